@@ -12,7 +12,7 @@ Module Modulos_sql_Deportes
         Dim sqlPromocodes As String
         Dim dtsPromocodes As DataSet
 
-        cnPromocodes = New OdbcConnection(Modulos_Connection_String_odbc.odbcMysql)
+        cnPromocodes = Modulos_Connection_String_odbc.odbcMysql
 
         dtsPromocodes = New DataSet
 
