@@ -314,7 +314,7 @@ Module Modulos_Calendario
                         dgvCalendario.Rows.Add()
                         dgvCalendario.Item(3, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbLoc"))
                         dgvCalendario.Item(4, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbVis"))
-                        If (dt1.Rows(j).Item("Estado") = 7) Then
+                        If (dt1.Rows(j).Item("idEstado") = 7) Then
                             dgvCalendario.Item(6, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("ResLoc")) + "-" + Trim(dt1.Rows(j).Item("ResVis"))
                         End If
                         If Not IsDBNull(dt1.Rows(j).Item("Fecha")) Then

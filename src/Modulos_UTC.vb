@@ -76,7 +76,7 @@ Module Modulos_UTC
 
                 'Actualizar las jornadas en Pruebas
                 sSql = "SELECT id, Fecha, Hora FROM CalendarioPruebas"
-                sSql = sSql & " WHERE idCompe   = " & Trim(iCompe_ACTIVA)
+                sSql = sSql & " WHERE idCompe   = " & Trim(idCompe)
                 sSql = sSql & "   AND idCal = " & Trim(rowMatch.Rows(i).Item("idCal"))
 
                 rowMatch_2 = New DataTable

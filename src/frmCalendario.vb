@@ -1146,7 +1146,7 @@ Public Class frmCalendario
             Exit Sub
         End If
 
-        Call PonerFechaUTC(-1, -99)
+        Call PonerFechaUTC(iCompe_ACTIVA, -99)
 
         MsgBox("PROCESO TERMINADO.")
 

@@ -335,7 +335,7 @@ Public Class frmCalendario_COPIAR
                                     Case "Fecha"
                                         If chkTodas.Checked Then
                                             ' With chkTodas checked, Fecha and Hora are written as
-                                            ' empty literals and Estado as 0. Because no value is
+                                            ' empty literals and idEstado as 0. Because no value is
                                             ' added to lValores, the ? markers and the values stay
                                             ' aligned.
                                             SQL = SQL & ",''"
@@ -351,7 +351,7 @@ Public Class frmCalendario_COPIAR
                                             lValores.Add(DT.Rows(i).Item(DT.Columns(k).ColumnName))
                                         End If
 
-                                    Case "Estado"
+                                    Case "idEstado"
                                         If chkTodas.Checked Then
                                             SQL = SQL & ",0"
                                         Else
