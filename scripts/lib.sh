@@ -21,14 +21,14 @@ install_packages() {
 start_db() {
     local run=$1 port=$2
     mkdir -p "$run"
-    local client=(mariadb --socket="$run/mysql.sock" -uroot)
+    local client=(mariadb --socket="$run/mysql.sock" -uroot --default-character-set=utf8mb4)
     if ! "${client[@]}" -e "SELECT 1" >/dev/null 2>&1; then
         if [ ! -d "$run/data/mysql" ]; then
             mariadb-install-db --datadir="$run/data" --user=root --lower-case-table-names=1 >/dev/null
         fi
         mariadbd --datadir="$run/data" --socket="$run/mysql.sock" --port="$port" --bind-address="$DB_HOST" \
             --user=root --lower-case-table-names=1 --sql-mode="" --character-set-server=utf8mb4 \
-            --pid-file="$run/mysql.pid" --log-error="$run/mysql.err" &
+            --pid-file="$run/mysql.pid" --log-error="$run/mysql.err" >>"$run/mysql.err" 2>&1 &
         for _ in $(seq 60); do "${client[@]}" -e "SELECT 1" >/dev/null 2>&1 && break; sleep 1; done
     fi
     if ! "${client[@]}" -e "USE optaesp_allsports" >/dev/null 2>&1; then

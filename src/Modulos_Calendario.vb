@@ -634,7 +634,7 @@ Module Modulos_Calendario
                 ' Columns are removed by name, not by index, because the For bound is fixed when
                 ' the loop starts and indices shift as columns go. This relies on the existing
                 ' columns carrying the names given below.
-                dataGrid.Columns.Remove("C" & Trim(j))
+                dataGrid.Columns.Remove("c" & Trim(j))
             Next j
         End If
         dataGrid.RowHeadersVisible = False

@@ -185,7 +185,7 @@ Friend Module Modulos_TV
 
         If DataGrid.ColumnCount > 0 Then
             For i = 0 To DataGrid.ColumnCount - 1
-                DataGrid.Columns.Remove("C" & Trim(i))
+                DataGrid.Columns.Remove("c" & Trim(i))
             Next
         End If
 

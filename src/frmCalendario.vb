@@ -297,7 +297,7 @@ Public Class frmCalendario
         iTipoCompe = dgvCompe.Item("idTipoCompe", iRowCompe).Value
         iTipoEquipos = dgvCompe.Item("idTipoEquipo", iRowCompe).Value
 
-        iJornadasCompe = dgvCompe.Item("NJornadas", iRowCompe).Value
+        iJornadasCompe = dgvCompe.Item("Njornadas", iRowCompe).Value
         iDivisionCompe = dgvCompe.Item("Division", iRowCompe).Value
         iTipoGestion = dgvCompe.Item("opcAgencia", iRowCompe).Value
 

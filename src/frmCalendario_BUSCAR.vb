@@ -78,7 +78,7 @@ Public Class frmCalendario_BUSCAR
 
         If dataGrid.ColumnCount > 0 Then
             For i = 0 To dataGrid.ColumnCount - 1
-                dataGrid.Columns.Remove("C" + Trim(i))
+                dataGrid.Columns.Remove("c" + Trim(i))
             Next
         End If
 

@@ -125,7 +125,7 @@ Public Class frmTelevisiones_EVEN
 
         If dataGrid.ColumnCount > 0 Then
             For i = 0 To dataGrid.ColumnCount - 1
-                dataGrid.Columns.Remove("C" & Trim(i))
+                dataGrid.Columns.Remove("c" & Trim(i))
             Next
         End If
 
