@@ -14,3 +14,18 @@ Public Class ArranqueTests
         Assert.Equal(3, f.MdiChildren.Length)
     End Sub
 End Class
+
+Public Class CompeticionTests
+    <Fact>
+    Public Sub J4_Elegir_competicion_carga_calendario_y_habilita_menus()
+        Arrancar()
+        Competicion(901, 1, 1, {1, "Alfa", "Beta", "20270110", "1800"}, {1, "Gamma", "Delta", "20270110", "2000"})
+
+        Elegir(901)
+
+        Assert.Equal(901, iCompe_ACTIVA)
+        Assert.True(Principal.menuFrmCALEND.Enabled)
+        Assert.True(Principal.menuFrmUTILID.Enabled)
+        Assert.Equal("Compe 901", Principal.txtCompe.Text)
+    End Sub
+End Class
