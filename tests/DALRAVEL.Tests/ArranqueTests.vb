@@ -13,6 +13,21 @@ Public Class ArranqueTests
         Assert.Equal("Finalizado", Array_Estados(7))
         Assert.Equal(3, f.MdiChildren.Length)
     End Sub
+
+    <Fact>
+    Public Sub J1_Con_una_sola_competicion_se_carga_sin_mostrar_la_lista()
+        Arrancar()
+        Competicion(902, 16, 1, {1, "Alfa", "Beta", "20270110", "1800"})
+        Try
+            CodigoDeporte = 16
+            Principal.Inicializar_Carga_Formulario()
+            Assert.Equal(902, iCompe_ACTIVA)
+            Assert.Equal(2, iJornadasCompe)
+            Assert.False(Principal.dgvCompe.Visible)
+        Finally
+            CodigoDeporte = 1
+        End Try
+    End Sub
 End Class
 
 Public Class CompeticionTests
