@@ -1070,9 +1070,14 @@ Module Modulos_Calendario
 
         Sacar_Jornada_NBA_USA = 0
 
-        ' The Windows zone id covers daylight saving. FindSystemTimeZoneById throws if the id is
-        ' missing on the machine.
-        Dim TimeZone As TimeZoneInfo = TimeZoneInfo.FindSystemTimeZoneById("Eastern Standard Time")
+        ' The Windows zone id covers daylight saving. Mono on Linux knows the zone only by its
+        ' IANA id, so that one is tried when the Windows id is missing.
+        Dim TimeZone As TimeZoneInfo
+        Try
+            TimeZone = TimeZoneInfo.FindSystemTimeZoneById("Eastern Standard Time")
+        Catch ex As TimeZoneNotFoundException
+            TimeZone = TimeZoneInfo.FindSystemTimeZoneById("America/New_York")
+        End Try
         Dim DateAndTime As DateTime
         Dim Offset As TimeSpan
 
