@@ -3,6 +3,8 @@
 set -e
 ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 DB_HOST=${DALRAVEL_DB_HOST:-127.0.0.1}
+# The code reads and writes dates in the Spanish culture of the machines it was written for (dd/mm/yyyy).
+export LANG=es_ES.UTF-8
 CONFIG_NAME='C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml'
 
 install_packages() {
