@@ -125,7 +125,7 @@ Public Class frmCalendario_BUSCAR
             Exit Sub
         End If
 
-        xestado = cbEstados.SelectedItem.indice
+        If cbEstados.SelectedIndex >= 0 Then xestado = cbEstados.SelectedItem.indice
         xnewestado = cbNewEstados.SelectedItem.indice
 
         ' Only current states 1 and 9 restrict the target state; any other current state allows
