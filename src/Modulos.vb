@@ -98,6 +98,8 @@ Module Modulos
         Dim i As Short
 
         controlCombo.Items.Clear()
+        ' Mono keeps the old text of the box after Clear; Windows empties it.
+        controlCombo.Text = ""
         For i = 0 To UBound(Array_Estados)
             If Trim(Array_Estados(i)) <> "" Then
                 ' The array index is stored with each item, so a selection maps back to the
