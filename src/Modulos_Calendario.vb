@@ -273,8 +273,7 @@ Module Modulos_Calendario
             dgvCalendario.Item(3, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
             dgvCalendario.Item(4, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
 
-            ' A result is shown only for idEstado 7. In the child rows below, the same column is
-            ' called Estado.
+            ' A result is shown only for idEstado 7, here and in the child rows below.
             If (dt.Rows(i).Item("idEstado") = 7) Then
                 dgvCalendario.Item(6, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("ResLoc")) + "-" + Trim(dt.Rows(i).Item("ResVis"))
             End If
