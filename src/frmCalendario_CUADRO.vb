@@ -914,7 +914,9 @@ Public Class frmCalendario_CUADRO
         For i = 0 To dgvEquipos.Rows.Count - 1
             If UCase(Mid(dgvEquipos.Rows(i).Cells(1).Value.ToString, 1, pos)) = UCase(Trim(txtBuscar.Text)) Then
                 dgvEquipos.FirstDisplayedScrollingRowIndex = i
-
+                ' Mono only stores that index; moving the current cell is what scrolls the row into view.
+                dgvEquipos.CurrentCell = dgvEquipos.Item(1, i)
+                dgvEquipos.ClearSelection()
                 Exit For
             End If
         Next
