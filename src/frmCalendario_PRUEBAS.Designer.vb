@@ -32,7 +32,6 @@ Partial Class frmCalendario_PRUEBAS
         Me.colId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colIdUnico = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colIdEstado = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colPuntuable = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.GroupPrueba = New System.Windows.Forms.GroupBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtFecha = New System.Windows.Forms.TextBox()
@@ -51,7 +50,7 @@ Partial Class frmCalendario_PRUEBAS
         Me.dgvPruebas.AllowUserToAddRows = False
         Me.dgvPruebas.AllowUserToDeleteRows = False
         Me.dgvPruebas.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.dgvPruebas.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colOrden, Me.colPrueba, Me.colFecha, Me.colHora, Me.colEstado, Me.colId, Me.colIdUnico, Me.colIdEstado, Me.colPuntuable})
+        Me.dgvPruebas.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colOrden, Me.colPrueba, Me.colFecha, Me.colHora, Me.colEstado, Me.colId, Me.colIdUnico, Me.colIdEstado})
         Me.dgvPruebas.Location = New System.Drawing.Point(8, 8)
         Me.dgvPruebas.MultiSelect = False
         Me.dgvPruebas.Name = "dgvPruebas"
@@ -118,13 +117,6 @@ Partial Class frmCalendario_PRUEBAS
         Me.colIdEstado.Name = "colIdEstado"
         Me.colIdEstado.ReadOnly = True
         Me.colIdEstado.Width = 50
-        '
-        'colPuntuable
-        '
-        Me.colPuntuable.HeaderText = "Puntuable"
-        Me.colPuntuable.Name = "colPuntuable"
-        Me.colPuntuable.ReadOnly = True
-        Me.colPuntuable.Width = 60
         '
         'GroupPrueba
         '
@@ -249,7 +241,6 @@ Partial Class frmCalendario_PRUEBAS
     Friend WithEvents colId As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colIdUnico As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colIdEstado As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colPuntuable As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents GroupPrueba As System.Windows.Forms.GroupBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtFecha As System.Windows.Forms.TextBox

@@ -51,8 +51,6 @@ Public Class frmCalendario_PRUEBAS
             dgvPruebas.Item(COL_CAL_PRU_IDPRU, i).Value = Trim(dt.Rows(i).Item("id"))
             dgvPruebas.Item(COL_CAL_PRU_IDUNI, i).Value = Trim(dt.Rows(i).Item("idPruebaUnico"))
             dgvPruebas.Item(COL_CAL_PRU_IDEST, i).Value = Trim(dt.Rows(i).Item("idEstado"))
-            ' COL_CAL_PRU_CHKPUN (puntuable) has no column in CalendarioPruebas to come from, so it
-            ' stays unchecked and is never written.
         Next
         dt = Nothing
 
