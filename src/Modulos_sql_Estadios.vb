@@ -42,7 +42,7 @@ Module Modulos_sql_Estadios
             ' list.
             Case Else
                 ' Estadio de Equipo Seleccionado
-                sqltmp = "SELECT IFNULL(EST.nbEstadio,'') as nbEstadio, EST.idEstadio, EQU.Pais"
+                sqltmp = "SELECT IFNULL(EST.nbEstadio,'') as nbEstadio, IFNULL(EST.idEstadio,0) as idEstadio, EQU.Pais"
                 sqltmp = sqltmp & " FROM Equipos EQU"
                 sqltmp = sqltmp & " LEFT OUTER JOIN Estadios EST          ON EST.idEstadio  = EQU.idEstadio"
                 sqltmp = sqltmp & " WHERE idEquipo = " & Trim(iEqu)
