@@ -300,6 +300,7 @@ Partial Public Class frmCalendario_CALEND
             Exit Sub
         End If
         dttmp = Nothing
+        dgvEquipos.Rows.Clear()
 
         ' The next phase's TFases decides where the teams come from. Types 1, 2 and 6 use calendar
         ' rows with a Clf mark, and type 3 uses the standings.
@@ -332,7 +333,6 @@ Partial Public Class frmCalendario_CALEND
                     ' The query already filters on a single CodFase, so every returned row passes
                     ' this check.
                     If jornada = dttmp.Rows(i).Item("CodFase") Then
-                        ' Rows are appended, and dgvEquipos is not cleared here.
                         dgvEquipos.Rows.Add()
                         ' Each marked row adds one team: the home side for 'L' and the away side
                         ' for 'V'.
