@@ -126,6 +126,11 @@ Public Class ToolStripCheckBox
             CType(Control, CheckBox).Checked = value
         End Set
     End Property
+
+    ' Mono's host disposes its control from the finalizer too, after the display is gone.
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then MyBase.Dispose(disposing)
+    End Sub
 End Class
 
 ''' <summary>Orders DataGridView rows by the value of one column read as a number.</summary>
