@@ -118,7 +118,7 @@ Public Class frmCalendario_FECHAS_JORNADA
 
         For i = 0 To tblJor.Rows.Count - 1
             dgvJor.Rows.Add()
-            dgvJor.Item("CodFase", dgvJor.RowCount - 1).Value = Trim(tblJor.Rows(i).Item("CodFase"))
+            dgvJor.Item("codFase", dgvJor.RowCount - 1).Value = Trim(tblJor.Rows(i).Item("CodFase"))
             dgvJor.Item("Grupo", dgvJor.RowCount - 1).Value = Trim(tblJor.Rows(i).Item("Grupo"))
             dgvJor.Item("Jornada", dgvJor.RowCount - 1).Value = Trim(tblJor.Rows(i).Item("Jornada"))
             If Trim(tblJor.Rows(i).Item("Fecha")) <> "" Then
