@@ -458,6 +458,8 @@ Public Class frmCalendario_MODELOS
         iProcedencia_CAL = 52
         frmCal_JORNADA = New frmCalendario_FECHAS_JORNADA
         frmCal_JORNADA.ShowDialog()
+        ' Disposed here: under Mono, finalizing a dialog whose owner is also garbage crashes the program.
+        frmCal_JORNADA.Dispose()
         frmCal_JORNADA = Nothing
 
     End Sub
