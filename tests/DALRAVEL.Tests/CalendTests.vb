@@ -74,27 +74,6 @@ Public Class CalendTests
         Return d.ToUniversalTime().ToString("yyyy-MM-dd'T'HH:mm:ss")
     End Function
 
-    ''' <summary>Runs abrir, which shows a dialog of type T, and works in that dialog while it is open.</summary>
-    Private Shared Sub EnDialogo(Of T As Form)(abrir As Action, hacer As Action(Of T))
-        Dim fallo As Exception = Nothing
-        Dim reloj As New Timer With {.Interval = 50}
-        AddHandler reloj.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                   If f Is Nothing OrElse Not f.Visible Then Exit Sub
-                                   reloj.Stop()
-                                   Try
-                                       hacer(f)
-                                   Catch ex As Exception
-                                       fallo = ex
-                                   End Try
-                                   f.Close()
-                               End Sub
-        reloj.Start()
-        abrir()
-        reloj.Dispose()
-        If fallo IsNot Nothing Then Throw fallo
-    End Sub
-
     <Fact>
     Public Sub J27_Jornada_fase_y_fecha_NBA_recargan_los_partidos()
         Liga(8401)

@@ -45,18 +45,6 @@ Public Class CuadroTests
         GetType(DataGridView).GetMethod("OnCellClick", Oculto).Invoke(dgv, {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
-    ''' <summary>Runs accion on the modal form of type T that the job opens next, then closes it.</summary>
-    Private Shared Sub EnDialogo(Of T As Form)(accion As Action(Of T))
-        Dim reloj As New Timer With {.Interval = 50}
-        AddHandler reloj.Tick, Sub()
-            Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-            If f Is Nothing Then Return
-            reloj.Stop()
-            Try : accion(f) : Finally : f.Close() : End Try
-        End Sub
-        reloj.Start()
-    End Sub
-
     <Fact>
     Public Sub J41_Cuadro_se_dibuja_y_arrastrar_un_jugador_a_una_casilla_graba_el_partido()
         Arrancar()
@@ -125,7 +113,8 @@ Public Class CuadroTests
                 " (8504, 1, 2, 'Pole', 2, '20270307', '1500'), (8504, 2, 3, 'Libres', 1, '20270320', '1000')")
             Elegir(8504)
             Dim filas = 0
-            EnDialogo(Of frmCalendario_PRUEBAS)(Sub(p)
+            Responder()
+            EnDialogo(Of frmCalendario_PRUEBAS)(Sub() Clic(frmCal_CALEND.dgvPartidos, COL_CAL_PRU, 0), Sub(p)
                 filas = p.dgvPruebas.RowCount
                 Clic(p.dgvPruebas, 1, 1)
                 p.txtFecha.Text = "08-03-2027"
@@ -134,8 +123,6 @@ Public Class CuadroTests
                 p.btnCambiar.PerformClick()
                 p.btnGrabar.PerformClick()
             End Sub)
-            Responder()
-            Clic(frmCal_CALEND.dgvPartidos, COL_CAL_PRU, 0)
 
             Assert.Equal(2, filas)
             Assert.Equal("PRUEBAS GRABADAS", Mensajes.Single())
@@ -162,7 +149,8 @@ Public Class CuadroTests
             frmCal_CALEND.cbFases.SelectedIndex = 0
 
             Dim titulo = "", jugadores As String() = Nothing
-            EnDialogo(Of frmCalendario_CALEND)(Sub(d)
+            Responder()
+            EnDialogo(Of frmCalendario_CALEND)(Sub() Clic(frmCal_CALEND.dgvPartidos, 4, 0), Sub(d)
                 titulo = d.Text
                 jugadores = Enumerable.Range(0, d.dgvEquipos.RowCount).Select(Function(i) CStr(d.dgvEquipos(1, i).Value)).ToArray()
                 d.indDGV = Array.IndexOf(jugadores, "Davis Esp")
@@ -175,8 +163,6 @@ Public Class CuadroTests
                 d.txtHora.Text = "1100"
                 d.btnAceptar.PerformClick()
             End Sub)
-            Responder()
-            Clic(frmCal_CALEND.dgvPartidos, 4, 0)
 
             Assert.Empty(Mensajes)
             Assert.Equal("CALENDARIO ESPAÑA  -  ITALIA", titulo)

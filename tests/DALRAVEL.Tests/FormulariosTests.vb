@@ -1,28 +1,8 @@
 ''' <summary>Utilidades items that open a dialog, filled in while it is shown.</summary>
 Public Class FormulariosTests
 
-    ''' <summary>Runs accion on the next dialog of type T once it shows, then closes it.</summary>
-    Private Shared Function Dialogo(Of T As Form)(accion As Action(Of T)) As Timer
-        Dim reloj As New Timer With {.Interval = 50}
-        AddHandler reloj.Tick,
-            Sub()
-                Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                If f Is Nothing Then Return
-                reloj.Stop()
-                Try
-                    accion(f)
-                Finally
-                    If f.Visible Then f.Close()
-                End Try
-            End Sub
-        reloj.Start()
-        Return reloj
-    End Function
-
     Private Shared Sub Abrir(Of T As Form)(menu As ToolStripMenuItem, accion As Action(Of T))
-        Dim reloj = Dialogo(accion)
-        menu.PerformClick()
-        reloj.Stop()
+        EnDialogo(AddressOf menu.PerformClick, accion)
     End Sub
 
     Private Shared Sub Seleccionar(lista As ListControl, indice As Integer)
@@ -145,12 +125,10 @@ Public Class FormulariosTests
         Responder("OK", "Yes", "Yes")
         Abrir(Of frmCalendario_MODELOS)(Principal.Util_CrearCalendarioModelo, Sub(f)
             Seleccionar(f.cbComMod, 3461)
-            Dim fechas = Dialogo(Of frmCalendario_FECHAS_JORNADA)(Sub(j)
+            EnDialogo(Of frmCalendario_FECHAS_JORNADA)(AddressOf f.btnActualizar.PerformClick, Sub(j)
                 j.dgvJor.Item("Fecha", 1).Value = "12-09-2026"
                 j.btnActualizar.PerformClick()
             End Sub)
-            f.btnActualizar.PerformClick()
-            fechas.Stop()
         End Sub)
         Assert.Equal("1 Alfa Beta |1 Gamma Delta |2 Beta Gamma 20260912|2 Delta Alfa 20260912", Cal("Jornada, nbLoc, nbVis, Fecha", 3462))
     End Sub

@@ -47,8 +47,10 @@ Module Programa
                 CType(f, FrmSelUser).btnAceptar.PerformClick()
             ElseIf f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim texto = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                ' Mono crashes finalizing a box whose owner is garbage too (the program's App.config stops that; the runner's does not).
                 Mensajes.Add(If(texto Is Nothing, f.Text, texto.GetValue(f)))
                 Console.WriteLine("MsgBox: " & Mensajes.Last())
+                GC.SuppressFinalize(f)
                 Dim boton = If(respuestas.Count > 0, respuestas.Dequeue(), Nothing)
                 For Each c As Control In f.Controls
                     If TypeOf c Is Button AndAlso (boton Is Nothing OrElse c.Text = boton) Then
@@ -58,6 +60,29 @@ Module Programa
                 Next
             End If
         Next
+    End Sub
+
+    ''' <summary>Runs abrir, which shows a modal dialog of type T, and works in that dialog while it is open.</summary>
+    Public Sub EnDialogo(Of T As Form)(abrir As Action, accion As Action(Of T))
+        Dim fallo As Exception = Nothing
+        Dim reloj As New Timer With {.Interval = 50}
+        AddHandler reloj.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                   If f Is Nothing Then Exit Sub
+                                   reloj.Stop()
+                                   Try
+                                       accion(f)
+                                   Catch ex As Exception
+                                       fallo = ex
+                                   End Try
+                                   If f.Visible Then f.Close()
+                                   ' Mono crashes finalizing a dialog whose owner is garbage too (the program's App.config stops that; the runner's does not).
+                                   GC.SuppressFinalize(f)
+                               End Sub
+        reloj.Start()
+        abrir()
+        reloj.Dispose()
+        If fallo IsNot Nothing Then Throw fallo
     End Sub
 
     Public Sub Ejecutar(sql As String, ParamArray valores As Object())
