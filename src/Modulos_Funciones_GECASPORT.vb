@@ -57,7 +57,7 @@ Module Modulos_Funciones_GECASPORT
     ''' <summary>True when sHora is a time HHMM (0000 to 2359); otherwise says so and gives False.</summary>
     Public Function Hora_Correcta(ByVal sHora As String) As Boolean
         sHora = Trim(sHora & "")
-        If Len(sHora) = 4 AndAlso IsNumeric(sHora) AndAlso Not sHora.Contains(".") AndAlso Val(Mid(sHora, 1, 2)) < 24 AndAlso Val(Mid(sHora, 3, 2)) < 60 Then Return True
+        If sHora Like "####" AndAlso Val(Mid(sHora, 1, 2)) < 24 AndAlso Val(Mid(sHora, 3, 2)) < 60 Then Return True
 
         MsgBox("HORA INCORRECTA: " & sHora & " (HHMM)", MsgBoxStyle.Exclamation, "")
         Return False
