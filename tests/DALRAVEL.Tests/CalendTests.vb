@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>The calendar child frmCal_CALEND on football competitions 8401-8413 and teams 8401-8420.</summary>
 Public Class CalendTests
     Private ReadOnly c As frmCalendario_CALEND
@@ -46,11 +44,6 @@ Public Class CalendTests
         Ejecutar("UPDATE Competiciones SET FechaInicio = '20270101', FechaFin = '20270110' WHERE idCompe = ?", id)
         Ejecutar("UPDATE Calendario SET FechaNBA = '2027-01-02T20:00:00-05:00:00' WHERE idCompe = ?", id)
         Elegir(id)
-    End Sub
-
-    Private Shared Sub Clic(f As Form, g As DataGridView, fila As Integer)
-        g.CurrentCell = g(2, fila)
-        f.GetType().GetMethod(g.Name & "_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {g, New DataGridViewCellEventArgs(2, fila)})
     End Sub
 
     Private Shared Sub Escoger(cb As ComboBox, nombre As String)
@@ -121,7 +114,7 @@ Public Class CalendTests
     <Fact>
     Public Sub J29_Modificar_guarda_los_cambios_del_partido_elegido()
         Liga(8406)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         Assert.Equal({"Alfa", "Beta", "24-01-2027", "2100"}, {c.txtLoc.Text, c.txtVis.Text, c.txtFecha.Text, c.txtHora.Text})
         c.txtFecha.Text = "25-01-2027"
         c.txtHora.Text = "1945"
@@ -132,11 +125,11 @@ Public Class CalendTests
     <Fact>
     Public Sub J30_Eliminar_solo_para_el_nivel_99()
         Liga(8407)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         Assert.False(c.btnEliminar.Enabled)
         Try
             Nivel_Usuario = 99
-            Clic(c, c.dgvPartidos, 0)
+            Clic(c.dgvPartidos, 2, 0)
             Responder("Yes")
             c.btnEliminar.PerformClick()
         Finally
@@ -149,7 +142,7 @@ Public Class CalendTests
     Public Sub J31_Vaciar_devuelve_el_partido_a_sus_huecos()
         Copa(8408)
         c.cbFases.SelectedIndex = 0
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         Responder("Yes")
         c.btnInicializar.PerformClick()
         Assert.Contains("C01 - C02", Mensajes(0))
@@ -160,7 +153,7 @@ Public Class CalendTests
     <Fact>
     Public Sub J32_Cambiar_local_por_visitante()
         Liga(8409)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         c.btnCambiar.PerformClick()
         c.btnModificar.PerformClick()
         Assert.Equal("Beta|Alfa|8402|8401", Campos(8409, 1, "nbLoc nbVis idLoc idVis"))
@@ -174,7 +167,7 @@ Public Class CalendTests
         Assert.Equal({"Alfa", "Delta"}, Nombres(c.dgvEquipos, 1))
         c.indDGV = 0 : c.btnLoc.PerformClick()
         c.indDGV = 1
-        GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.txtVis, {New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+        Soltar(c.txtVis)
         Assert.Equal({"Alfa", "8401", "Delta", "8404"}, {c.txtLoc.Text, c.txtCodLoc.Text, c.txtVis.Text, c.txtCodVis.Text})
 
         c.chkClasificados.Checked = False
@@ -186,7 +179,7 @@ Public Class CalendTests
     <Fact>
     Public Sub J34_Todos_los_estadios_todos_los_arbitros_y_asistentes()
         Liga(8411)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         c.btnTodosEstadios.PerformClick()
         c.btnTodosArbitros.PerformClick()
         c.btnMasArbitros.PerformClick()
@@ -202,7 +195,7 @@ Public Class CalendTests
     <Fact>
     Public Sub J35_TV_anade_y_borra_la_programacion_del_partido()
         Liga(8412)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         Const cuenta = "SELECT COUNT(*) FROM TelevisionesProgramacion WHERE idCompe = 8412 AND idCal = 1 AND idTV = 8401 AND Fecha = '20270124' AND Hora = '2100'"
         EnDialogo(Of frmTelevisiones_EVEN)(Sub() c.btnTV.PerformClick(),
             Sub(f)
@@ -210,7 +203,7 @@ Public Class CalendTests
                 Escoger(f.cbRetra, "Directo")
                 f.btnAñadir.PerformClick()
                 Assert.Equal(1, CInt(Valor(cuenta)))
-                Clic(f, f.dgvProg, 0)
+                Clic(f.dgvProg, 2, 0)
                 Responder("Yes")
                 f.btnEliminar.PerformClick()
             End Sub)
@@ -220,7 +213,7 @@ Public Class CalendTests
     <Fact>
     Public Sub J36_UTC_convierte_la_hora_y_la_pasa_al_partido()
         Liga(8413)
-        Clic(c, c.dgvPartidos, 0)
+        Clic(c.dgvPartidos, 2, 0)
         EnDialogo(Of frmCalendario_UTC)(Sub() c.btnUTC.PerformClick(),
             Sub(f)
                 f.txtIdZona.Text = "America/New_York"

@@ -5,11 +5,6 @@ Public Class CuadroTests
         Return Global.DALRAVEL.My.MyProject.Forms.frmCalendario_CUADRO
     End Function
 
-    ''' <summary>Changes the sport as a click on its row of the sports list does.</summary>
-    Private Shared Sub Deporte(codigo As Integer)
-        Principal.Cambiar_Deporte(Enumerable.Range(0, Principal.dgvDep.RowCount).First(Function(f) CInt(Principal.dgvDep(1, f).Value) = codigo))
-    End Sub
-
     Private Shared Function Nombre(id As Integer) As String
         Return If(id > 0, "Cuadro " & Format(id - 85000000, "00"), "Ganador")
     End Function
@@ -40,11 +35,6 @@ Public Class CuadroTests
         Return Cuadro.PicCuadro.Controls.OfType(Of TextBox).First(Function(t) CStr(t.Tag) = tag)
     End Function
 
-    Private Shared Sub Clic(dgv As DataGridView, columna As Integer, fila As Integer)
-        dgv.CurrentCell = dgv(columna, fila)
-        GetType(DataGridView).GetMethod("OnCellClick", Oculto).Invoke(dgv, {New DataGridViewCellEventArgs(columna, fila)})
-    End Sub
-
     <Fact>
     Public Sub J41_Cuadro_se_dibuja_y_arrastrar_un_jugador_a_una_casilla_graba_el_partido()
         Arrancar()
@@ -65,7 +55,7 @@ Public Class CuadroTests
 
             ' The press on the row keeps it in indDGV; the drop lands on the empty visitor of game 8.
             GetType(frmCalendario_CUADRO).GetField("indDGV", Oculto).SetValue(Cuadro, CShort(fila))
-            GetType(Control).GetMethod("OnDragDrop", Oculto).Invoke(Casilla("1,8,2"), {New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+            Soltar(Casilla("1,8,2"))
             Assert.Equal({85000039, "Cuadro 39", "ESP"}, Leer("SELECT idVis, nbVis, PaisVis FROM Calendario WHERE idCompe = 8501 AND CodFase = 4 AND Orden = 8").Rows(0).ItemArray)
             Assert.Equal("Cuadro 39", Casilla("1,8,2").Text)
 

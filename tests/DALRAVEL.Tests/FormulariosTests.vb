@@ -42,7 +42,7 @@ Public Class FormulariosTests
 
     Private Shared Sub Motociclismo(prueba As Action)
         Arrancar()
-        Principal.Cambiar_Deporte(Enumerable.Range(0, Principal.dgvDep.RowCount).First(Function(r) Principal.dgvDep.Item(1, r).Value = 10))
+        Deporte(10)
         Try
             prueba()
         Finally

@@ -28,7 +28,7 @@ Public Class PrincipalTests
             f.menuCbDep.PerformClick()
             Assert.True(f.dgvDep.Visible)
             Dim fila = f.dgvDep.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells(1).Value) = 2).Index
-            Pulsar(f, "dgvDep_CellClick", New DataGridViewCellEventArgs(0, fila))
+            Clic(f.dgvDep, 0, fila)
 
             Assert.Equal(2, CodigoDeporte)
             Assert.Contains("(Fútbol Sala Masculino)", f.Text)

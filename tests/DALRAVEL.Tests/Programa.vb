@@ -119,13 +119,29 @@ Module Programa
         Return idCompe
     End Function
 
+    ''' <summary>Clicks the cell as a user does: the grid raises its CellClick.</summary>
+    Public Sub Clic(dgv As DataGridView, columna As Integer, fila As Integer)
+        dgv.CurrentCell = dgv(columna, fila)
+        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(columna, fila)})
+    End Sub
+
+    ''' <summary>Drops on the control what a drag from a list carries: the forms read the dragged row themselves.</summary>
+    Public Sub Soltar(destino As Control)
+        GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(destino, {New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+    End Sub
+
+    ''' <summary>Changes the sport as a click on its row of the sports list does.</summary>
+    Public Sub Deporte(codigo As Integer)
+        Principal.Cambiar_Deporte(Enumerable.Range(0, Principal.dgvDep.RowCount).First(Function(f) CInt(Principal.dgvDep(1, f).Value) = codigo))
+    End Sub
+
     ''' <summary>Chooses the competition in the main form's list as a user's click does.</summary>
     Public Sub Elegir(idCompe As Integer)
         Dim f = Principal
         Call Cargar_Competiciones_DataGrid(f.dgvCompe, CodigoDeporte, 0, "")
         For fila = 0 To f.dgvCompe.RowCount - 1
             If f.dgvCompe.Item("idCompe", fila).Value = idCompe Then
-                GetType(frmCalendario).GetMethod("dgvCompe_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.dgvCompe, New DataGridViewCellEventArgs(0, fila)})
+                Clic(f.dgvCompe, 0, fila)
                 Exit Sub
             End If
         Next

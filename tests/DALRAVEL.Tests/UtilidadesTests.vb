@@ -61,7 +61,7 @@ Public Class UtilidadesTests
         Ejecutar("REPLACE INTO Jugadores VALUES (6211, 'Nadal', 'ESP', 12), (6212, 'Sinner', 'ITA', 12)")
         Dim f = Principal
         Try
-            f.Cambiar_Deporte(Enumerable.Range(0, f.dgvDep.RowCount).First(Function(r) f.dgvDep.Item(1, r).Value = 12))
+            Deporte(12)
             Elegir(6508)
             Responder()
             f.ActualizarPaiesJugadoresTenisToolStripMenuItem.PerformClick()
