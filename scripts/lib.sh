@@ -3,14 +3,15 @@
 set -e
 ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 DB_HOST=${DALRAVEL_DB_HOST:-127.0.0.1}
-# The code reads and writes dates in the Spanish culture of the machines it was written for (dd/mm/yyyy).
-export LANG=es_ES.UTF-8
+# The code reads and writes dates in the Spanish culture of the machines it was written for (dd/mm/yyyy),
+# and takes their local zone, Madrid, as the one the match times are given in.
+export LANG=es_ES.UTF-8 TZ=Europe/Madrid
 CONFIG_NAME='C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml'
 
 install_packages() {
     local missing=()
     for p in mono-runtime mono-devel libmono-system-windows-forms4.0-cil libmono-system-data4.0-cil \
-             unixodbc odbc-mariadb mariadb-server "$@"; do
+             unixodbc odbc-mariadb mariadb-server tzdata "$@"; do
         dpkg -s "$p" >/dev/null 2>&1 || missing+=("$p")
     done
     if [ ${#missing[@]} -gt 0 ]; then

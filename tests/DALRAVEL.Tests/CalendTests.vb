@@ -63,10 +63,6 @@ Public Class CalendTests
         Return String.Join("|", columnas.Split(" "c).Select(Function(col) r(col).ToString()))
     End Function
 
-    Private Shared Function Utc(d As DateTime) As String
-        Return d.ToUniversalTime().ToString("yyyy-MM-dd'T'HH:mm:ss")
-    End Function
-
     <Fact>
     Public Sub J27_Jornada_fase_y_fecha_NBA_recargan_los_partidos()
         Liga(8401)
@@ -92,7 +88,8 @@ Public Class CalendTests
         c.txtOrden.Text = "7"
         c.btnAceptar.PerformClick()
 
-        Assert.Equal("Omega d'Or|Gamma|8420|8403|20270105|0130|" & Utc(#1/5/2027 1:30 AM#) & "|2027-01-05|2|8402|2|7|0",
+        ' Madrid is UTC+1 in winter.
+        Assert.Equal("Omega d'Or|Gamma|8420|8403|20270105|0130|2027-01-05T00:30:00|2027-01-05|2|8402|2|7|0",
                      Campos(8404, 2, "nbLoc nbVis idLoc idVis Fecha Hora FechaUTC FechaNBA Jornada idEstadio GSDirecto Orden idEstado"))
         Assert.Equal(8401, CInt(Valor("SELECT idArbitro FROM CalendarioArbitros WHERE idCompe = 8404 AND idCal = 2 AND idOrden = 1")))
     End Sub
@@ -116,15 +113,18 @@ Public Class CalendTests
         Liga(8406)
         Clic(c.dgvPartidos, 2, 0)
         Assert.Equal({"Alfa", "Beta", "24-01-2027", "2100"}, {c.txtLoc.Text, c.txtVis.Text, c.txtFecha.Text, c.txtHora.Text})
-        c.txtFecha.Text = "25-01-2027"
+        c.txtFecha.Text = "25-04-2027"
         c.txtHora.Text = "1945"
         c.btnModificar.PerformClick()
-        Assert.Equal("20270125|1945|" & Utc(#1/25/2027 7:45 PM#), Campos(8406, 1, "Fecha Hora FechaUTC"))
+        ' Madrid is UTC+2 in summer.
+        Assert.Equal("20270425|1945|2027-04-25T17:45:00", Campos(8406, 1, "Fecha Hora FechaUTC"))
     End Sub
 
     <Fact>
-    Public Sub J30_Eliminar_solo_para_el_nivel_99()
+    Public Sub J30_Eliminar_solo_para_el_nivel_99_y_con_sus_arbitros()
         Liga(8407)
+        Ejecutar("REPLACE INTO CalendarioArbitros VALUES (8407, 2, 1, 8402)")
+        c.cbJornadas.SelectedIndex = 1
         Clic(c.dgvPartidos, 2, 0)
         Assert.False(c.btnEliminar.Enabled)
         Try
@@ -135,7 +135,17 @@ Public Class CalendTests
         Finally
             Nivel_Usuario = 1000
         End Try
-        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Calendario WHERE idCompe = 8407 AND idCal = 1")))
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Calendario WHERE idCompe = 8407 AND idCal = 2")))
+
+        ' The next match takes the same idCal, with a referee of its own.
+        Equipo("Zeta") : c.btnLoc.PerformClick()
+        Equipo("Eta") : c.btnVis.PerformClick()
+        c.txtFecha.Text = "31-01-2027" : c.txtHora.Text = "1800"
+        Escoger(c.cbArbitros, "Arbitro 84")
+        Responder()
+        c.btnAceptar.PerformClick()
+        Assert.Empty(Mensajes)
+        Assert.Equal("8401", String.Join(" ", Leer("SELECT idArbitro FROM CalendarioArbitros WHERE idCompe = 8407 AND idCal = 2").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
     End Sub
 
     <Fact>
@@ -172,8 +182,9 @@ Public Class CalendTests
 
         c.chkClasificados.Checked = False
         c.cbFases.SelectedIndex = 0
-        c.txtBuscar.Text = "tau"
-        Assert.True(c.dgvEquipos.FirstDisplayedScrollingRowIndex > 0)
+        c.txtBuscar.Text = "zeta"
+        c.dgvEquipos.Refresh()
+        Assert.True(c.dgvEquipos.Rows(Array.IndexOf(Nombres(c.dgvEquipos, 1), "Zeta")).Displayed)
     End Sub
 
     <Fact>
@@ -220,7 +231,7 @@ Public Class CalendTests
                 f.btnCalularDES.PerformClick()
                 f.btnAceptar.PerformClick()
             End Sub)
-        Dim madrid = TimeZoneInfo.ConvertTime(#1/24/2027 9:00 PM#, TimeZoneInfo.FindSystemTimeZoneById("America/New_York"), TimeZoneInfo.Local)
-        Assert.Equal({madrid.ToString("dd-MM-yyyy"), madrid.ToString("HHmm")}, {c.txtFecha.Text, c.txtHora.Text})
+        ' 21:00 of 24-01-2027 in New York is 02:00 UTC, 03:00 in Madrid.
+        Assert.Equal({"25-01-2027", "0300"}, {c.txtFecha.Text, c.txtHora.Text})
     End Sub
 End Class
