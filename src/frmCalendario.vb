@@ -671,6 +671,7 @@ Public Class frmCalendario
 
     Private Sub Util_ComprobarCuadroTenis_Click(sender As Object, e As EventArgs) Handles Util_ComprobarCuadroTenis.Click
 
+        frmCalendario_CUADRO.Inicializar_Carga_Formulario()
         Call Reorganizar_Formularios(frmCalendario_CUADRO, frmCalendario_CUADRO.Name)
         frmCalendario_CUADRO.Comprobar_Cuadro_Tenis(True)
 
@@ -753,8 +754,12 @@ Public Class frmCalendario
         ' The dialog reads iTipoCambio, so it must be set before ShowDialog. The same applies to
         ' iProcedencia_CAL in the other utilities.
         Dim FrmUtil As New frmCalendario_COPIAR
+        Dim iRowActiva As Short = iRowCompe
         iTipoCambio = 23
         FrmUtil.ShowDialog()
+        ' The dialog makes each source it shows the active competition; the one chosen here is active again.
+        iRowCompe = iRowActiva
+        Call Cargar_Datos_Formularios()
     End Sub
 
     Private Sub Util_CopiarFechasDeUnCalendarioAOtro_Click(sender As Object, e As EventArgs) Handles Util_CopiarFechasDeUnCalendarioAOtro.Click

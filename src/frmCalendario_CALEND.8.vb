@@ -136,6 +136,9 @@ Partial Public Class frmCalendario_CALEND
             If UCase(Mid(dgvEquipos.Rows(i).Cells(1).Value.ToString, 1, ln)) = UCase(Trim(txtBuscar.Text)) Then
                 Try
                     dgvEquipos.FirstDisplayedScrollingRowIndex = i
+                    ' Mono only stores that index; moving the current cell is what scrolls the row into view.
+                    dgvEquipos.CurrentCell = dgvEquipos.Item(1, i)
+                    dgvEquipos.ClearSelection()
                     Exit For
                 Catch
                 End Try
@@ -386,6 +389,7 @@ Partial Public Class frmCalendario_CALEND
             MsgBox("sql = " & Trim(sql) & ", Err: " & ex.ToString)
             Exit Sub
         End Try
+        BorrarArbitrosDeUnPartido(Trim(iCompe_ACTIVA), Trim(txtIdCal.Text))
 
         ' For these sports the round numbering must be redone by hand. The same warning is shown
         ' twice, with a prompt in between.

@@ -63,8 +63,8 @@ Public Class frmCalendario_COPIAR
 
     Private Sub cbCompe_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbCompe.SelectedIndexChanged
 
-        ' The source becomes the active competition. Copiar_Calendario and Actualizar_Fechas save
-        ' these globals and set them back at their end.
+        ' The source becomes the active competition while the dialog is open. Its caller makes the
+        ' competition chosen in the main window active again when it closes.
         sCompe_ACTIVA = String.Format("{0:00000}", cbCompe.Items(cbCompe.SelectedIndex).indice)
         iCompe_ACTIVA = cbCompe.Items(cbCompe.SelectedIndex).indice
         Sacar_Partidos_Calendario(dgvPartidos, frmCal_CALEND.dgvEquipos, frmCal_CALEND.cbJornadas, frmCal_CALEND.cbFases, frmCal_CALEND.cbGrupos, frmCal_CALEND.cbFechaNBA, 1)

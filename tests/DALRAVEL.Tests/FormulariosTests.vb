@@ -149,6 +149,8 @@ Public Class FormulariosTests
                 f.btnAceptar.PerformClick()
             End Sub)
             Assert.Equal("1 Jerez   0|2 Mugello   0", Cal("Jornada, nbLoc, Fecha, Hora, idEstado", 3495))
+            ' The competition chosen in the main window is the active one again.
+            Assert.Equal({"03495", "Compe 3495"}, {sCompe_ACTIVA, sDescri_ACTIVA})
         End Sub)
     End Sub
 
