@@ -671,9 +671,8 @@ Public Class frmCalendario
 
     Private Sub Util_ComprobarCuadroTenis_Click(sender As Object, e As EventArgs) Handles Util_ComprobarCuadroTenis.Click
 
-        frmCalendario_CUADRO.Inicializar_Carga_Formulario()
         Call Reorganizar_Formularios(frmCalendario_CUADRO, frmCalendario_CUADRO.Name)
-        frmCalendario_CUADRO.Comprobar_Cuadro_Tenis(True)
+        frmCalendario_CUADRO.Inicializar_Carga_Formulario(True)
 
     End Sub
 

@@ -27,7 +27,7 @@ Public Class frmCalendario_CUADRO
 
     End Sub
 
-    Public Sub Inicializar_Carga_Formulario()
+    Public Sub Inicializar_Carga_Formulario(Optional ByVal bMensaje As Boolean = False)
         Dim ComprobarClasi As Boolean = False
 
         ' The listed sport codes always draw the bracket. Other sports draw it only when the
@@ -75,7 +75,7 @@ Public Class frmCalendario_CUADRO
                 End Select
 
                 ' COMPROBAR EL CUADRO DE ELIMINATORIAS 
-                Comprobar_Cuadro_Tenis(False)
+                Comprobar_Cuadro_Tenis(bMensaje)
             End If
         Else
             GrupoJug.Visible = False                ' NO SE VEN LOS JUGADORES 

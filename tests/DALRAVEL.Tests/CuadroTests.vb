@@ -78,7 +78,7 @@ Public Class CuadroTests
             ' Straight after the choice: the check draws the chosen competition's bracket first.
             Responder()
             Principal.Util_ComprobarCuadroTenis.PerformClick()
-            Assert.Contains("INCORRECTO" & vbCr & vbCr & "NÚMERO DE JUGADORES ERRONEOS:   1", Mensajes.Last())
+            Assert.Contains("INCORRECTO" & vbCr & vbCr & "NÚMERO DE JUGADORES ERRONEOS:   1", Mensajes.Single())
             Assert.Equal(Drawing.Color.Red, Casilla("2,1,1").BackColor)
 
             Ejecutar("UPDATE Calendario SET idLoc = 85000001 WHERE idCompe = 8502 AND idCal = 9")
