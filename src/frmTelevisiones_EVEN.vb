@@ -426,6 +426,18 @@ Public Class frmTelevisiones_EVEN
         MsgBox("EVENTO ELIMINADO", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "")
     End Sub
 
+    Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
+        ' The window goes back to how it opens for adding: the fixture's date and hour, no row
+        ' loaded, Añadir enabled again.
+        txtFec.Text = frmCal_CALEND.txtFecha.Text
+        txtHor.Text = frmCal_CALEND.txtHora.Text
+        txtIdProgra.Text = ""
+        cbTV.SelectedIndex = -1
+        cbRetra.SelectedIndex = -1
+        btnAñadir.Enabled = True
+        btnEliminar.Enabled = False
+    End Sub
+
     Private Sub btnXml_Click(sender As Object, e As EventArgs) Handles btnXml.Click
         Dim i As Short
         Dim msg As String = ""

@@ -217,8 +217,14 @@ Public Class CalendTests
                 Clic(f.dgvProg, 2, 0)
                 Responder("Yes")
                 f.btnEliminar.PerformClick()
+                Assert.Equal(0, CInt(Valor(cuenta)))
+                ' Cancelar lets a broadcast be added again after a row was chosen.
+                f.btnCancelar.PerformClick()
+                Escoger(f.cbTV, "Canal 84")
+                Escoger(f.cbRetra, "Directo")
+                f.btnAñadir.PerformClick()
             End Sub)
-        Assert.Equal(0, CInt(Valor(cuenta)))
+        Assert.Equal(1, CInt(Valor(cuenta)))
     End Sub
 
     <Fact>
