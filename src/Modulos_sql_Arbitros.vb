@@ -17,7 +17,7 @@ Module Modulos_sql_Arbitros
         Dim iArb As Int16 = -1
         Dim sqltmp As String
 
-        sqltmp = "SELECT CAL.idArbitro as idArbitro"
+        sqltmp = "SELECT CAL.idArbitro as idArbitro, CAL.idOrden as idOrden"
         ' The left join gives NULL names for ids missing from Arbitros; IFNULL turns them into ''
         ' so the string field never receives DBNull.
         sqltmp = sqltmp & ", IFNULL(ARB.nbArbitro,'') as nbArbitro"
@@ -39,9 +39,9 @@ Module Modulos_sql_Arbitros
             Exit Sub
         End Try
 
-        ' Assumes at most four referee rows per match, since only slots 0 to 3 exist.
+        ' Each row goes to the slot of its idOrden (1 to 4), so a slot with no row stays empty.
         For itmp = 0 To dtbl.Rows.Count - 1
-            iArb = iArb + 1
+            iArb = dtbl.Rows(itmp)("idOrden") - 1
             Datos_Arbitros(iArb).idArbitro = dtbl.Rows(itmp)("idArbitro")
             Datos_Arbitros(iArb).nbArbitro = dtbl.Rows(itmp)("nbArbitro")
         Next

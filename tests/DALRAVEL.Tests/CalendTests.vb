@@ -201,6 +201,18 @@ Public Class CalendTests
         c.btnModificar.PerformClick()
         Assert.Equal("8404", Campos(8411, 1, "idEstadio"))
         Assert.Equal(8402, CInt(Valor("SELECT idArbitro FROM CalendarioArbitros WHERE idCompe = 8411 AND idCal = 1 AND idOrden = 2")))
+        ' A main referee and a 4º árbitro only: each comes back in the slot of its idOrden.
+        Clic(c.dgvPartidos, 2, 0)
+        c.cbArbitros1.SelectedIndex = -1
+        Escoger(c.cbArbitros3, "Asistente 84")
+        c.btnModificar.PerformClick()
+        c.cbJornadas.SelectedIndex = 1
+        c.cbJornadas.SelectedIndex = 0
+        Clic(c.dgvPartidos, 2, 0)
+        Assert.Equal({"", "Asistente 84"}, {c.cbArbitros1.Text, c.cbArbitros3.Text})
+        c.btnModificar.PerformClick()
+        Const arbitros = "SELECT GROUP_CONCAT(idOrden, ':', idArbitro ORDER BY idOrden) FROM CalendarioArbitros WHERE idCompe = 8411 AND idCal = 1"
+        Assert.Equal("1:8401,4:8402", Valor(arbitros))
     End Sub
 
     <Fact>
