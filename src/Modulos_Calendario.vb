@@ -767,7 +767,7 @@ Module Modulos_Calendario
 
         If dataGrid.ColumnCount > 0 Then
             'Borramos las columnas existentes
-            For j = 0 To CShort((dataGrid.ColumnCount - 1))
+            For j = CShort((dataGrid.ColumnCount - 1)) To 0 Step -1
                 Try
                     dataGrid.Columns.Remove(dataGrid.Columns(j).Name)
                 Catch ex As Exception

@@ -98,7 +98,7 @@ Module Modulos_UTC
                         sFechaUTC = PonerFechaHoraUTC(CType(rowMatch_2.Rows(j).Item("Fecha"), String), CType(rowMatch_2.Rows(j).Item("Hora"), String))
                         sSql = "UPDATE CalendarioPruebas SET "
                         sSql = sSql & "FechaUTC=?"
-                        sSql = sSql & ",DesUTC=?"
+                        If rowMatch.Rows(i).Item("idEstadio") > 0 Then sSql = sSql & ",DesUTC=?"
 
                         sSql = sSql & " WHERE id  = " & Trim(rowMatch_2.Rows(j).Item("id"))
 
@@ -106,8 +106,8 @@ Module Modulos_UTC
                             Dim cmd = New Odbc.OdbcCommand(sSql, odbcMysql)
                             cmd.Parameters.AddWithValue("@FechaUTC", sFechaUTC)
                             ' Every event takes the offset of its match day, which is empty if no
-                            ' stadium zone was found.
-                            cmd.Parameters.AddWithValue("@DesUTC", sDesplazamientoUTC)
+                            ' stadium zone was found; with no stadium both keep the offset they have.
+                            If rowMatch.Rows(i).Item("idEstadio") > 0 Then cmd.Parameters.AddWithValue("@DesUTC", sDesplazamientoUTC)
                             cmd.ExecuteNonQuery()
                         Catch ex As Exception
                             MsgBox("sql = " & Trim(sSql) & ", Err: " & ex.ToString)
@@ -463,9 +463,9 @@ Module Modulos_UTC
         iHoraLocal = iHoraLocalMin \ 60
         iMinuto = iHoraLocalMin Mod 60
 
-        ' DateSerial handles day 0 and day 32 by moving into the neighbouring month. Splitting its
-        ' text on "/" assumes the current culture prints dates as day/month/year.
-        sValues = Split(DateSerial(Mid(sdate, 1, 4), Mid(sdate, 5, 2), CDbl(Mid(sdate, 7)) + idaysToShift), "/")
+        ' DateSerial handles day 0 and day 32 by moving into the neighbouring month. Its text is
+        ' written as day/month/year whatever the culture, then split on "/".
+        sValues = Split(DateSerial(Mid(sdate, 1, 4), Mid(sdate, 5, 2), CDbl(Mid(sdate, 7)) + idaysToShift).ToString("dd'/'MM'/'yyyy"), "/")
 
         If sTime = "" Then
             sHoraLocal = String.Format("{0:0000}", CInt(sValues(2))) & "-" & String.Format("{0:00}", CInt(sValues(1))) & "-" & String.Format("{0:00}", CInt(sValues(0))) & "T"

@@ -99,7 +99,7 @@ Module Modulos_sql_Calendario
                     Case Is = 2
                         'Hasta la jornada
                         If cbJor.SelectedIndex >= 0 Then
-                            sqltmp = sqltmp & " AND Jornada >= ?"
+                            sqltmp = sqltmp & " AND Jornada <= ?"
                             lstParametros.Add(Trim(cbJor.Items(cbJor.SelectedIndex).indice))
                         End If
                     Case Is = 3
@@ -192,7 +192,7 @@ Module Modulos_sql_Calendario
             '************************************************
             ' Si a 0 el idLoc tb es 0. No es un empate
             ' Si a 0 el idLoc NO es 0. Es un empate
-            If dt.Rows(i).Item("idLoc") > 0 And dt.Rows(i).Item("idLoc") > 0 Then
+            If dt.Rows(i).Item("idLoc") > 0 And dt.Rows(i).Item("idVis") > 0 Then
                 iPartidosReales += 1
             End If
             dgvPar.Rows.Add()

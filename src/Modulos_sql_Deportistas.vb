@@ -237,7 +237,16 @@ Module Modulos_sql_Deportistas
                                 sqltmp = sqltmp & " ORDER BY nbEquipo"
                             Case 2 'Deportistas son Jugadores
                                 sqltmp = "SELECT nbJugador, idJugador, Pais FROM Jugadores "
-                                sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
+                                Select Case CodigoDeporte
+                                    Case 212
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(12) & "," & Trim(112) & ")"
+                                    Case 219
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(19) & "," & Trim(119) & ")"
+                                    Case 272
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(72) & "," & Trim(172) & ")"
+                                    Case Else
+                                        sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
+                                End Select
                                 sqltmp = sqltmp & "   AND Pais IN (?,?)"
                                 bPaisDavis = True
                                 sqltmp = sqltmp & " ORDER BY nbJugador"

@@ -585,7 +585,9 @@ Public Class frmCalendario
 
         Dim sqlTmp As String
         Dim idEstadio As Integer
-        If SiNo = vbYes Then
+        ' The stadium is the one chosen in the calendar window; with none chosen nothing is changed.
+        If SiNo = vbYes And frmCal_CALEND.cbEstadios.SelectedIndex >= 0 Then
+            idEstadio = frmCal_CALEND.cbEstadios.SelectedItem.indice
 
             Cursor = Cursors.WaitCursor
             '
@@ -804,6 +806,8 @@ Public Class frmCalendario
 
                     MsgBox("PROCESO TERMINADO", MsgBoxStyle.Information, "")
 
+                    Cursor = Cursors.Default
+                Case Else
                     Cursor = Cursors.Default
             End Select
 
@@ -1182,8 +1186,8 @@ Public Class frmCalendario
         sqlTmp += " FROM Calendario CAL"
         sqlTmp += " LEFT OUTER JOIN Competiciones  COM  ON COM.idCompe = CAL.idCompe"
         sqlTmp += " WHERE PaisLoc IN('','ZZZ')"
-        ' The SELECT spans every competition of sport codes 12 and 112, not only the active one.
-        sqlTmp += "   AND COM.idDeporte IN(12,112)"
+        ' The SELECT spans every competition of the racket sports, not only the active one.
+        sqlTmp += "   AND COM.idDeporte IN(12,19,72,112,119,172,212,219,272)"
         '
         'Elegimos los Loc a actualizar
         '
@@ -1251,7 +1255,7 @@ Public Class frmCalendario
         sqlTmp += " FROM Calendario CAL"
         sqlTmp += " LEFT OUTER JOIN Competiciones  COM  ON COM.idCompe = CAL.idCompe"
         sqlTmp += " WHERE PaisVis IN('','ZZZ')"
-        sqlTmp += "   AND COM.idDeporte IN(12,112)"
+        sqlTmp += "   AND COM.idDeporte IN(12,19,72,112,119,172,212,219,272)"
         '
         'Elegimos los Vis a actualizar
         '
@@ -1606,6 +1610,10 @@ Public Class frmCalendario
         End If
         If frmCal_CALEND.cbDirecto.SelectedIndex < 0 Then
             MsgBox("Hay que seleccionar una  forma de directo", MsgBoxStyle.Critical, "Atención")
+            Exit Sub
+        End If
+        If Trim(frmCal_CALEND.txtCodLoc.Text) = "" Then
+            MsgBox("Hay que seleccionar un equipo local", MsgBoxStyle.Critical, "Atención")
             Exit Sub
         End If
         '

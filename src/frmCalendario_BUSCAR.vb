@@ -52,16 +52,20 @@ Public Class frmCalendario_BUSCAR
 
     Private Sub btnBuscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuscar.Click
 
-        ' -1 is passed when no state is chosen.
+        ' -1 is passed when no state is chosen, and 0 (every team) when no team or rival is.
         Dim xestado As Int16 = -1
         If cbEstados.SelectedIndex >= 0 Then xestado = cbEstados.SelectedItem.indice
+        Dim xequ As Integer = 0, xrival As Integer = 0
+        If cbEqu.SelectedIndex >= 0 Then xequ = cbEqu.SelectedItem.indice
+        If cbRival.SelectedIndex >= 0 Then xrival = cbRival.SelectedItem.indice
 
-        Call Buscar_Partidos(Me.cbEqu.Items(Me.cbEqu.SelectedIndex).indice, Me.cbTipo.Items(Me.cbTipo.SelectedIndex).indice, Me.cbRival.Items(Me.cbRival.SelectedIndex).indice, dgvCalendario, txtFec.Text, xestado)
+        Call Buscar_Partidos(xequ, Me.cbTipo.Items(Me.cbTipo.SelectedIndex).indice, xrival, dgvCalendario, txtFec.Text, xestado)
     End Sub
 
     Private Sub cbEqu_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbEqu.SelectedIndexChanged
         ' Choosing the entry with indice 0 resets role and rival to their first entries; the Count
-        ' checks let this run before those combos are filled.
+        ' checks let this run before those combos are filled. No team chosen changes nothing.
+        If Me.cbEqu.SelectedIndex < 0 Then Exit Sub
         If Me.cbEqu.Items(Me.cbEqu.SelectedIndex).indice = 0 Then
             If Me.cbTipo.Items.Count <> 0 Then Me.cbTipo.SelectedIndex = 0
             If Me.cbRival.Items.Count <> 0 Then Me.cbRival.SelectedIndex = 0

@@ -50,10 +50,10 @@ Partial Public Class frmCalendario_CALEND
             Rc = odbcComando.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("sql = " & Trim(sql) & ", Err: " & ex.ToString)
+            Me.Cursor = Cursors.Default
             Exit Sub
         End Try
 
-        ' The cursor is reset only on success, because the error branch returns before this line.
         Me.Cursor = Cursors.Default
         MsgBox("EL PROCESO HA TERMINADO", MsgBoxStyle.Information, "")
     End Sub
@@ -86,6 +86,7 @@ Partial Public Class frmCalendario_CALEND
                 Rc = odbcComando.ExecuteNonQuery()
             Catch ex As Exception
                 MsgBox("sql = " & Trim(sql) & ", Err: " & ex.ToString)
+                Me.Cursor = Cursors.Default
                 Exit Sub
             End Try
 
@@ -115,7 +116,7 @@ Partial Public Class frmCalendario_CALEND
         ' row keyed by idCal with the same value.
         sqlDATA = "SELECT * FROM Calendario"
         sqlDATA = sqlDATA & " WHERE idCalDavis = " & Trim(iIdCal)
-        sqlDATA = sqlDATA & "   AND Codigo = " & Trim(iCompe_ACTIVA)
+        sqlDATA = sqlDATA & "   AND idCompe = " & Trim(iCompe_ACTIVA)
 
         Dim Local As Integer = 0
         Dim Visitante As Integer = 0
@@ -264,8 +265,9 @@ Partial Public Class frmCalendario_CALEND
                     End If
                 End If
 
-                Dim sOrdFase As Object
-                sOrdFase = cbFases.Items(cbFases.SelectedIndex).indice
+                ' A phase typed in txtCodFas stands in for one chosen in the combo.
+                Dim sOrdFase As Object = Trim(txtCodFas.Text)
+                If cbFases.SelectedIndex >= 0 Then sOrdFase = cbFases.Items(cbFases.SelectedIndex).indice
                 ' Phases whose indice is 1 or 2 also need a position chosen in cbPuesto.
                 If (sOrdFase = 1 OrElse sOrdFase = 2) AndAlso cbPuesto.SelectedIndex < 0 Then
                     MsgBox("DEBE INDICAR EL PUESTO QUE SE JUEGAN EN ESTA FASE", MsgBoxStyle.Exclamation, "")
@@ -392,9 +394,9 @@ Partial Public Class frmCalendario_CALEND
         '***************************************
         '**  TENIS 
         If cbFases.Enabled Then
-            Dim sOrdFase As Object
-            sOrdFase = cbFases.Items(cbFases.SelectedIndex).indice
-            If (sOrdFase = 1 OrElse sOrdFase = 2) AndAlso cbFases.SelectedIndex < 0 Then
+            Dim sOrdFase As Object = Trim(txtCodFas.Text)
+            If cbFases.SelectedIndex >= 0 Then sOrdFase = cbFases.Items(cbFases.SelectedIndex).indice
+            If (sOrdFase = 1 OrElse sOrdFase = 2) AndAlso cbPuesto.SelectedIndex < 0 Then
                 MsgBox("DEBE INDICAR EL PUESTO QUE SE JUEGAN EN ESTA FASE", MsgBoxStyle.Exclamation, "")
                 Exit Function
             End If

@@ -190,6 +190,7 @@ Partial Public Class frmCalendario_CALEND
                                 ' must be set before ShowDialog.
                                 iIdCalPru = txtIdCal.Text
                                 fpru.ShowDialog()
+                                fpru.Dispose()
 
                             Case 11
                                 If cbEstadios.SelectedIndex < 0 Then
@@ -227,6 +228,7 @@ Partial Public Class frmCalendario_CALEND
                                 ' handled below. It is set back to 1 once ShowDialog returns.
                                 iProcedencia = 2
                                 f2.ShowDialog()
+                                f2.Dispose()
                                 iProcedencia = 1
                         End Select
                 End Select

@@ -128,7 +128,7 @@ Partial Public Class frmCalendario_CALEND
         Dim i As Integer
         Dim ln As Integer
 
-        ln = Len(txtBuscar.Text)
+        ln = Len(Trim(txtBuscar.Text))
 
         For i = 0 To dgvEquipos.Rows.Count - 1
             ' This is a case-insensitive prefix match on the name column. An empty search matches
@@ -285,7 +285,7 @@ Partial Public Class frmCalendario_CALEND
                 Dim CodId As Integer = -((tbl_tmp.Rows(0).Item("CodFase") * 1000) + ((tbl_tmp.Rows(0).Item("Orden") * 2)))
                 CodId = CodId * 10 - tbl_tmp.Rows(0).Item("Orden")
                 sql += ",idVis=" & Trim(CodId)
-                sql += ",nbVis='" & CodClf & String.Format("{0:00}", iOrden_Davis * 2) & "'"
+                sql += ",nbVis='" & CodClf & String.Format("{0:00}", iOrden_Davis * 2) & "_" & String.Format("{0:00}", tbl_tmp.Rows(0).Item("Orden")) & "'"
             End If
 
             sql += ",idEstadio=0"

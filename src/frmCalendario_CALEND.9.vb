@@ -11,9 +11,8 @@ Partial Public Class frmCalendario_CALEND
         End If
 
         ' A status of 7 in column 51 of the current row marks the match as finished, and the swap
-        ' is refused. CurrentCell must not be Nothing here, so a match row has to be selected
-        ' first.
-        If dgvPartidos.Item(51, dgvPartidos.CurrentCell.RowIndex).Value = 7 Then
+        ' is refused. With no current row there is no stored match to check.
+        If dgvPartidos.CurrentCell IsNot Nothing AndAlso dgvPartidos.Item(51, dgvPartidos.CurrentCell.RowIndex).Value = 7 Then
             MsgBox("ESTE PARTIDO ESTÁ FINALIZADO, NO SE PUEDE CAMBIAR", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -154,6 +153,7 @@ Partial Public Class frmCalendario_CALEND
         Dim oTelevision As New frmTelevisiones_EVEN
 
         oTelevision.ShowDialog()
+        oTelevision.Dispose()
 
     End Sub
 
@@ -161,6 +161,7 @@ Partial Public Class frmCalendario_CALEND
         Dim oCalendarioUTC As New frmCalendario_UTC
 
         oCalendarioUTC.ShowDialog()
+        oCalendarioUTC.Dispose()
 
     End Sub
 

@@ -387,8 +387,8 @@ Public Class frmCalendario_COPIAR
                 End If
             End If
             ' With chkTodas checked, the inserted rows carry blank dates. Trials are then built
-            ' from the rows read back from the destination, not from the source rows.
-            If chkTodas.Checked Then
+            ' from the rows read back from each destination that was chosen and written.
+            If chkTodas.Checked And lstCompe.GetItemChecked(j) And bSiNo Then
                 SQL = "SELECT * FROM Calendario"
                 SQL = SQL & " WHERE idCompe = ?"
 

@@ -735,6 +735,7 @@ Public Class frmCalendario_CUADRO
                     PicCuadro.Controls.Remove(txtCuadro_ORD(iFas, iNumJug))
                     For iLocVis = 1 To 2
                         PicCuadro.Controls.Remove(txtCuadro_NOM(iFas, iNumJug, iLocVis))
+                        PicCuadro.Controls.Remove(txtCuadro_IDS(iFas, iNumJug, iLocVis))
                     Next iLocVis
                 Next iNumJug
             End If
@@ -909,7 +910,7 @@ Public Class frmCalendario_CUADRO
     Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged
         Dim i As Integer
         Dim pos As Integer
-        pos = Len(txtBuscar.Text)
+        pos = Len(Trim(txtBuscar.Text))
 
         For i = 0 To dgvEquipos.Rows.Count - 1
             If UCase(Mid(dgvEquipos.Rows(i).Cells(1).Value.ToString, 1, pos)) = UCase(Trim(txtBuscar.Text)) Then

@@ -236,6 +236,8 @@ Public Class frmCalendario_FECHAS_JORNADA
         Dim iFila As Integer
         Dim iColumna As Integer
 
+        ' A header click chooses no row.
+        If e.RowIndex < 0 Then Exit Sub
         iFila = dgvJor.CurrentCell.RowIndex
         iColumna = dgvJor.CurrentCell.ColumnIndex
 

@@ -65,13 +65,18 @@ Public Class frmCalendario_MODELOS
         ' cbComMod's handler return at once.
         Me.cbComMod.Text = "" : Me.cbComMod.SelectedIndex = -1
         btnSubir.Enabled = True : btnBajar.Enabled = True
+        iRowModelo = -1
 
         ' Buscar Jornadas > 1
         If Comprobar_Mas_de_Una_Jornada(Me.cbCom.SelectedItem.indice) Then
-            ' Only a target whose stored calendar has no round above 1 is accepted.
+            ' Only a target whose stored calendar has no round above 1 is accepted. Nothing of
+            ' the previous target stays to be mapped or saved into this one.
             MsgBox("ESTÁ COMPETICIÓN TIENE MÁS DE UNA JORNADA", MsgBoxStyle.Exclamation, "")
+            dgvJor.Rows.Clear() : dgvEqu.Rows.Clear() : dgvJorMod.Rows.Clear()
+            cbComMod.Enabled = False
             Exit Sub
         End If
+        cbComMod.Enabled = True
 
         ' Cargar Jornada
         Sacar_Partidos_Calendario_Jornada(dgvJor, Me.cbCom.SelectedItem.indice, 1)
@@ -442,6 +447,7 @@ Public Class frmCalendario_MODELOS
                     MsgBox("sql = " + Trim(sqlstr) + ", Err: " + ex.ToString)
                     ' Each match is written by itself with no transaction, so an error here leaves
                     ' the earlier rows saved.
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End Try
             End If
@@ -572,6 +578,14 @@ Public Class frmCalendario_MODELOS
     ''' last, so the pair takes the highest numbers unless it is moved with the arrows.
     ''' </summary>
     Private Sub cbDescansa_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbDescansa.SelectedIndexChanged
+        If cbDescansa.SelectedIndex < 0 Then Exit Sub
+        ' A new choice replaces the rest match and the "?" team of the previous one.
+        For iRow As Integer = dgvJor.RowCount - 1 To 0 Step -1
+            If dgvJor.Item("idLoc", iRow).Value = -1 Or dgvJor.Item("idVis", iRow).Value = -1 Then dgvJor.Rows.RemoveAt(iRow)
+        Next
+        For iRow As Integer = dgvEqu.RowCount - 1 To 0 Step -1
+            If dgvEqu.Item("idEquipo", iRow).Value = -1 Then dgvEqu.Rows.RemoveAt(iRow)
+        Next
         dgvJor.Rows.Add()
         dgvJor.Item("Jornada", dgvJor.Rows.Count - 1).Value = 1
         Select Case cbDescansa.SelectedItem.indice

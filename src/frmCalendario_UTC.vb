@@ -102,7 +102,8 @@ Public Class frmCalendario_UTC
             'Convertir la hora de la Zona con la local (MADRID)
             Dim MadHor As DateTime
             ' hh has no Kind, so ConvertTime reads it as a time in zonaHoraria. A time inside that
-            ' zone's daylight-saving gap makes ConvertTime throw.
+            ' zone's daylight-saving gap does not exist there and is refused.
+            If zonaHoraria.IsInvalidTime(hh) Then MsgBox("HORA INCORRECTA: " & txtHorORI.Text, MsgBoxStyle.Exclamation, "") : Exit Sub
             MadHor = TimeZoneInfo.ConvertTime(hh, zonaHoraria, TimeZoneInfo.Local)
 
             ' Written back as dd-mm-aaaa and hhmm so the result can be converted again in the
@@ -148,6 +149,7 @@ Public Class frmCalendario_UTC
             Dim MadHor As DateTime
             ' Mirror of btnCalularDES: the Madrid fields are the input and the origin fields
             ' receive the result.
+            If TimeZoneInfo.Local.IsInvalidTime(hh) Then MsgBox("HORA INCORRECTA: " & txtHorDES.Text, MsgBoxStyle.Exclamation, "") : Exit Sub
             MadHor = TimeZoneInfo.ConvertTime(hh, TimeZoneInfo.Local, zonaHoraria)
 
             txtFecORI.Text = String.Format("{0:00}", MadHor.Day) & "-" & String.Format("{0:00}", MadHor.Month) & "-" & String.Format("{0:0000}", MadHor.Year)

@@ -186,6 +186,7 @@ Public Class frmTelevisiones_EVEN
         ' idProg 0 sends this to the INSERT branch. That branch writes the new id into
         ' txtIdProgra, which the grid row below reads at column 30.
         Grabar_Datos_Entrada("A", 0, Evento)
+        If Trim(txtIdProgra.Text) = "" Then Exit Sub
 
         ' The new row is appended at the bottom rather than reloaded. It does not follow the
         ' query's date/hour ordering until the next load.
@@ -361,6 +362,8 @@ Public Class frmTelevisiones_EVEN
                         Dim i As Integer = da.ExecuteNonQuery
                     Catch ex As Exception
                         MsgBox("sql = " & Trim(sqltmp) & ", Err: " & ex.ToString)
+                        ' No id is left for the caller, which then adds no grid row.
+                        txtIdProgra.Text = ""
                         Exit Sub
                     End Try
 
@@ -374,7 +377,8 @@ Public Class frmTelevisiones_EVEN
 
     Private Sub dgvProg_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvProg.CellClick
         ' The clicked row index is kept in iRowProgTV. The combos are set by matching their indice
-        ' against the row's hidden key columns.
+        ' against the row's hidden key columns. A header click loads nothing.
+        If e.RowIndex < 0 Then Exit Sub
         iRowProgTV = dgvProg.CurrentCell.RowIndex
         For i As Short = 0 To cbTV.Items.Count - 1
             If cbTV.Items(i).indice = dgvProg(20, iRowProgTV).Value Then
@@ -423,6 +427,9 @@ Public Class frmTelevisiones_EVEN
             Exit Sub
         End Try
 
+        ' The deleted row leaves the grid, and the window goes back to adding.
+        dgvProg.Rows.RemoveAt(iRowProgTV)
+        btnCancelar_Click(sender, e)
         MsgBox("EVENTO ELIMINADO", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "")
     End Sub
 

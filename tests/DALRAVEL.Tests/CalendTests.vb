@@ -118,6 +118,21 @@ Public Class CalendTests
         c.btnModificar.PerformClick()
         ' Madrid is UTC+2 in summer.
         Assert.Equal("20270425|1945|2027-04-25T17:45:00", Campos(8406, 1, "Fecha Hora FechaUTC"))
+
+        ' A motorcycling cup shows its races before any phase is chosen: one clicked keeps its phase and round.
+        Try
+            Deporte(10)
+            Competicion(8414, 10, 2, {1, "GP Qatar", "", "20270308", "1700"})
+            Ejecutar("UPDATE Calendario SET CodFase = 3 WHERE idCompe = 8414")
+            Ejecutar("REPLACE INTO CompeticionesFases (idCompe, CodFase, TFases, NJornadas) VALUES (8414, 3, 1, 1)")
+            Elegir(8414)
+            Clic(c.dgvPartidos, 2, 0)
+            c.txtHora.Text = "1915"
+            c.btnModificar.PerformClick()
+            Assert.Equal("1915|3|1", Campos(8414, 1, "Hora CodFase Jornada"))
+        Finally
+            Deporte(1)
+        End Try
     End Sub
 
     <Fact>
@@ -167,6 +182,13 @@ Public Class CalendTests
         c.btnCambiar.PerformClick()
         c.btnModificar.PerformClick()
         Assert.Equal("Beta|Alfa|8402|8401", Campos(8409, 1, "nbLoc nbVis idLoc idVis"))
+
+        ' With no match row chosen the sides of a new match swap too.
+        c.dgvPartidos.CurrentCell = Nothing
+        Equipo("Gamma") : c.btnLoc.PerformClick()
+        Equipo("Delta") : c.btnVis.PerformClick()
+        c.btnCambiar.PerformClick()
+        Assert.Equal({"Delta", "Gamma"}, {c.txtLoc.Text, c.txtVis.Text})
     End Sub
 
     <Fact>
@@ -222,6 +244,8 @@ Public Class CalendTests
         Const cuenta = "SELECT COUNT(*) FROM TelevisionesProgramacion WHERE idCompe = 8412 AND idCal = 1 AND idTV = 8401 AND Fecha = '20270124' AND Hora = '2100'"
         EnDialogo(Of frmTelevisiones_EVEN)(Sub() c.btnTV.PerformClick(),
             Sub(f)
+                ' A header click on the empty grid (Mono's grid does not raise it itself).
+                f.GetType().GetMethod("dgvProg_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.dgvProg, New DataGridViewCellEventArgs(2, -1)})
                 Escoger(f.cbTV, "Canal 84")
                 Escoger(f.cbRetra, "Directo")
                 f.btnAñadir.PerformClick()
@@ -230,6 +254,8 @@ Public Class CalendTests
                 Responder("Yes")
                 f.btnEliminar.PerformClick()
                 Assert.Equal(0, CInt(Valor(cuenta)))
+                Assert.Equal(0, f.dgvProg.RowCount)
+                Assert.True(f.btnAñadir.Enabled)
                 ' Cancelar lets a broadcast be added again after a row was chosen.
                 f.btnCancelar.PerformClick()
                 Escoger(f.cbTV, "Canal 84")

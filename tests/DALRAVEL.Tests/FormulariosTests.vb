@@ -134,11 +134,48 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
+    Public Sub J16_Equipo_que_descansa_flechas_y_destino_con_mas_de_una_jornada()
+        Arrancar()
+        Competicion(3467, 1, 1, {1, "Uno", "Dos", "", ""}, {1, "Tres", "Cuatro", "", ""}, {2, "Dos", "Tres", "", ""}, {2, "Cuatro", "Uno", "", ""})
+        Equipos(3467, "Uno", "Dos", "Tres", "Cuatro")
+        Competicion(3466, 1, 1, {1, "Alfa", "Beta", "", ""}, {1, "Gamma", "Delta", "", ""})
+        Equipos(3466, "Alfa", "Beta", "Gamma", "Delta")
+        Competicion(3464, 1, 1, {1, "Alfa", "Beta", "", ""})
+        Equipos(3464, "Alfa", "Beta", "Gamma")
+        Competicion(3465, 1, 1, {1, "Eta", "Zeta", "", ""})
+        Equipos(3465, "Eta", "Zeta", "Theta")
+        Dim modelo = Cal("Jornada, nbLoc, nbVis", 3467)
+        Elegir(3466)
+        Responder("OK", "OK", "OK", "No")
+        Abrir(Of frmCalendario_MODELOS)(Principal.Util_CrearCalendarioModelo, Sub(f)
+            ' Changing the rest from home to away leaves one rest match and one "?" team.
+            Seleccionar(f.cbCom, 3464)
+            f.cbDescansa.SelectedIndex = 0
+            f.cbDescansa.SelectedIndex = 1
+            Assert.Equal("Alfa-Beta ?-Gamma", String.Join(" ", f.dgvJor.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("nbLoc").Value & "-" & r.Cells("nbVis").Value)))
+            Assert.Equal(1, f.dgvEqu.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells("nbEquipo").Value = "?"))
+            ' Another target forgets the rest entry and the row chosen for the arrows.
+            Clic(f.dgvJor, 1, 1)
+            Seleccionar(f.cbCom, 3465)
+            f.btnBajar.PerformClick()
+            ' A target with more than one jornada is refused, and saving then writes nothing into it.
+            Seleccionar(f.cbCom, 3466)
+            Seleccionar(f.cbComMod, 3467)
+            Seleccionar(f.cbCom, 3467)
+            f.btnActualizar.PerformClick()
+        End Sub)
+        Assert.Equal({"DEBE SELECCIONAR UN PARTIDO", "ESTÁ COMPETICIÓN TIENE MÁS DE UNA JORNADA", "CALENDARIO CREADO"}, Mensajes.Take(3))
+        Assert.Equal(modelo, Cal("Jornada, nbLoc, nbVis", 3467))
+    End Sub
+
+    <Fact>
     Public Sub J17_Copiar_calendario_sin_fechas_deja_los_partidos_sin_comenzar()
         Motociclismo(Sub()
             Competicion(3494, 10, 5, {1, "Jerez", "", "20270320", "1400"}, {2, "Mugello", "", "20270410", "1400"})
             Ejecutar("UPDATE Competiciones M, Calendario C SET M.idEstado = 7, C.idEstado = 7 WHERE M.idCompe = 3494 AND C.idCompe = 3494")
             Competicion(3495, 10, 5, {1, "Viejo", "", "20260101", "1000"})
+            Competicion(3496, 10, 5, {1, "Otro", "", "20260101", "1000"})
+            Ejecutar("REPLACE INTO CalendarioPruebasPlantilla (idCompeUnico, idPruebaUnico, Orden, nbPrueba) VALUES (3495, 1, 1, 'Carrera')")
             Elegir(3495)
             Responder("Yes")
             Abrir(Of frmCalendario_COPIAR)(Principal.Util_DuplicarCalendario, Sub(f)
@@ -149,6 +186,8 @@ Public Class FormulariosTests
                 f.btnAceptar.PerformClick()
             End Sub)
             Assert.Equal("1 Jerez   0|2 Mugello   0", Cal("Jornada, nbLoc, Fecha, Hora, idEstado", 3495))
+            ' Each match copied gets its trial, with no date; a competition left unchecked changes none and gets none.
+            Assert.Equal("3495 ,3495 ", Valor("SELECT GROUP_CONCAT(idCompe, ' ', Fecha ORDER BY idCompe, idCal) FROM CalendarioPruebas WHERE idCompe IN (3495, 3496)"))
             ' The competition chosen in the main window is the active one again.
             Assert.Equal({"03495", "Compe 3495"}, {sCompe_ACTIVA, sDescri_ACTIVA})
         End Sub)

@@ -112,6 +112,12 @@ Public Class PrincipalTests
         Assert.Equal({"1", "2", "10"}, Columna(2))
         Pulsar(b, "dgvCalendario_ColumnHeaderMouseClick", clic)
         Assert.Equal({"10", "2", "1"}, Columna(2))
+
+        ' With the team and the rival boxes left empty every match is listed.
+        b.cbEqu.SelectedIndex = -1
+        b.cbRival.SelectedIndex = -1
+        b.btnBuscar.PerformClick()
+        Assert.Equal(4, b.dgvCalendario.RowCount)
     End Sub
 
     <Fact>

@@ -51,6 +51,21 @@ Public Class UtilidadesTests
         Responder("Yes")
         Principal.Util_ActualizarEstadios.PerformClick()
         Assert.Equal("6301|0|0", Col(id, "idEstadio"))
+
+        ' Racket sports take the stadium chosen in the calendar window.
+        Competicion(6517, 12, 2, {1, "Nadal", "Sinner", "20270110", "1200"})
+        Ejecutar("REPLACE INTO Estadios (idEstadio, nbEstadio, IdDeporte) VALUES (6302, 'Pista 6302', 12)")
+        Try
+            Deporte(12)
+            Elegir(6517)
+            Dim cb = frmCal_CALEND.cbEstadios
+            cb.SelectedIndex = cb.FindStringExact("Pista 6302")
+            Responder("Yes")
+            Principal.Util_ActualizarEstadios.PerformClick()
+            Assert.Equal("6302", Col(6517, "idEstadio"))
+        Finally
+            Principal.menuFutbol.PerformClick()
+        End Try
     End Sub
 
     <Fact>
