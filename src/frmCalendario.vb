@@ -4,7 +4,7 @@ Public Class frmCalendario
 
         If bActivateMain Then
             bActivateMain = False
-            iModoTrabajo = 2
+            iModoTrabajo = MODO_TRABAJO_EN_SERVIDOR
             bMySqlConnection = False
             Nivel_Usuario = -1
             Unidad_Servidor = "c:"
@@ -34,7 +34,7 @@ Public Class frmCalendario
                 Me.MdiChildren(i).Show()
             Next
             'Puesta a cero de todas las coincidencias
-            CodigoDeporte = 1
+            CodigoDeporte = DEP_FUT_MAS
             NombreDeporte = "Fútbol Masculino"
             Cargar_Deportes_DataGrid(dgvDep, "")
 
@@ -101,7 +101,7 @@ Public Class frmCalendario
         'Sesiones de trabajo a Cero
         bMySqlConnection = False
         'Definimos el deporte para que carguen las competiciones
-        CodigoDeporte = 1
+        CodigoDeporte = DEP_FUT_MAS
 
         'Comprobar si se ha cargado el formulario con algún parámetro
         LineaComandos = Microsoft.VisualBasic.Command()
@@ -118,14 +118,14 @@ Public Class frmCalendario
         Call Reorganizar_Formularios(frmCal_CALEND, frmCal_CALEND.Name)
 
         'Competiciones
-        Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, 0, "")
+        Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, ESTADO_COMPE_NO_FINALIZADO, "")
 
-        iProcedencia = 1
+        iProcedencia = OPC_FORM_MDI
 
         'Escoller opcions del MENÚ a inhabilitar depenent del sistema de competició triat
         'OPCIONS DEL MENÚ SEGONS EL DEPORT
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 For i = 0 To ToolStripCAL.Items.Count - 1
                     Select Case ToolStripCAL.Items(i).Name
                         Case "menuFrmCALEND"
@@ -145,13 +145,13 @@ Public Class frmCalendario
         menuFrmUTILID.Enabled = False
         Util_GenerarInfofutbolCalendario.Enabled = True
         Select Case CodigoDeporte
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Util_GenerarInfofutbolCalendario.Enabled = False
         End Select
 
         Util_ComprobarCuadroTenis.Enabled = False
         Select Case CodigoDeporte
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
 
                 Util_ComprobarCuadroTenis.Enabled = True
 
@@ -163,38 +163,38 @@ Public Class frmCalendario
         Util_ActualizarNombres.Enabled = True
 
         Select Case CodigoDeporte
-            Case 9, 10, 11, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_RALLY, DEP_DAKAR
                 Util_ActualizarNombres.Enabled = False
         End Select
 
 
         Util_JornadaVuelta.Enabled = True
         Select Case CodigoDeporte
-            Case 9, 10, 11, 12, 19, 72, 111, 112, 119, 172, 211, 212, 219, 272
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_RALLY, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_DAKAR, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Util_JornadaVuelta.Enabled = False
         End Select
 
         Util_CambiarJornada.Enabled = True
         Select Case CodigoDeporte
-            Case 11, 12, 19, 72, 111, 112, 119, 172, 212, 219, 272
+            Case DEP_AUT, DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_RALLY, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Util_CambiarJornada.Enabled = False
         End Select
 
         Util_CambiarFechas.Enabled = True
         Select Case CodigoDeporte
-            Case 9, 10, 11, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_RALLY, DEP_DAKAR
                 Util_CambiarFechas.Enabled = False
         End Select
 
         Util_DuplicarCalendario.Enabled = False
         Select Case CodigoDeporte
-            Case 10, 11, 111, 211
+            Case DEP_MOT, DEP_AUT, DEP_RALLY, DEP_DAKAR
                 Util_DuplicarCalendario.Enabled = True
         End Select
 
         Util_CopiarFechasDeUnCalendarioAOtro.Enabled = True
         Select Case CodigoDeporte
-            Case 9, 11, 12, 19, 72, 111, 112, 119, 172, 212, 219, 272
+            Case DEP_CIC_MAS, DEP_AUT, DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_RALLY, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Util_CopiarFechasDeUnCalendarioAOtro.Enabled = False
         End Select
 
@@ -303,7 +303,7 @@ Public Class frmCalendario
 
         Select Case iTipoCompe
 
-            Case 4
+            Case TIPO_NBA
                 ' Both dates are required for type 4. Exiting here leaves the globals above
                 ' already pointing at this row, while the child forms and menus keep their
                 ' previous state.
@@ -330,7 +330,7 @@ Public Class frmCalendario
         ' For the same sport codes that disable the three view buttons below, the search form is
         ' not reloaded.
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 '
             Case Else
                 Call frmCalendario_BUSCAR.Inicializar_Carga_Formulario()
@@ -343,7 +343,7 @@ Public Class frmCalendario
         menuFrmUTILID.Enabled = True
 
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 menuFrmCALEND.Enabled = False
                 menuFrmBUSCAR.Enabled = False
                 menuFrmCUADRO.Enabled = False
@@ -352,20 +352,20 @@ Public Class frmCalendario
         Util_CambiarFechas.Enabled = True
         Util_CambiarJornada.Enabled = True
         Select Case iTipoCompe
-            Case 4
+            Case TIPO_NBA
                 Util_CambiarFechas.Enabled = False
                 Util_CambiarJornada.Enabled = False
         End Select
         '
         Util_JornadaVuelta.Enabled = True
         Select Case iTipoCompe
-            Case 4
+            Case TIPO_NBA
                 Util_JornadaVuelta.Enabled = False
         End Select
 
         Util_ActualizarNombres.Enabled = True
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 Util_ActualizarNombres.Enabled = False
         End Select
 
@@ -378,14 +378,14 @@ Public Class frmCalendario
         Util_RenumerarJornadas.Enabled = False
         Util_CalcularFechaNBA.Enabled = False
         Select Case iTipoCompe
-            Case 4
+            Case TIPO_NBA
                 Util_RenumerarJornadas.Enabled = True
                 Util_CalcularFechaNBA.Enabled = True
         End Select
 
         Util_CrearCalendarioModelo.Enabled = False
         Select Case iTipoCompe
-            Case 1
+            Case TIPO_LIGA
                 Util_CrearCalendarioModelo.Enabled = True
         End Select
 
@@ -397,7 +397,7 @@ Public Class frmCalendario
     ''' </summary>
     Sub Actualizar_Nombres()
 
-        If iTipoEquipos = 2 Then
+        If iTipoEquipos = TIPO_SELECCIONES Then
             SiNo = MsgBox("SÓLO SE ACTUALIZARÁN LOS NOMBRES DE LOS EQUIPOS." + vbCr + _
                       vbCr + "¿ DESEA CONTINUAR ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "")
         Else
@@ -441,7 +441,7 @@ Public Class frmCalendario
                 ' For these sport codes only the name is copied. PaisLoc and PaisVis are left as
                 ' they are.
                 Select Case CodigoDeporte
-                    Case 9, 10, 11, 109, 111, 211
+                    Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
 
                         '
                     Case Else
@@ -468,12 +468,11 @@ Public Class frmCalendario
                     Exit Sub
                 End Try
 
-                sNombre = Trim(TCalendario.Rows(i)("nbEquipo"))
                 sPais = Nothing
                 sqlTmp = "UPDATE Calendario "
                 sqlTmp += " SET nbVis = ?"
                 Select Case CodigoDeporte
-                    Case 9, 10, 11, 109, 111, 211
+                    Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                         '
                     Case Else
                         sPais = Trim(TCalendario.Rows(i)("Pais"))
@@ -510,7 +509,7 @@ Public Class frmCalendario
     ''' </summary>
     Sub Actualizar_Estadios()
 
-        If iTipoEquipos = 2 Then
+        If iTipoEquipos = TIPO_SELECCIONES Then
             MsgBox("LAS SELECCIONES NO TIENEN DEFINIDOS ESTADIOS", MsgBoxStyle.Exclamation, "")
             Exit Sub
         End If
@@ -741,7 +740,7 @@ Public Class frmCalendario
         ' The row index is Short, so rows beyond 32767 cannot be reached. The first row whose code
         ' is 1, the default sport set at startup, is selected and scrolled into view.
         For i As Short = 0 To dgvDep.RowCount - 1
-            If dgvDep.Item(1, i).Value = 1 Then
+            If dgvDep.Item(1, i).Value = DEP_FUT_MAS Then
                 Call Cambiar_Deporte(i)
                 dgvDep.Rows(i).Selected = True
                 dgvDep.FirstDisplayedScrollingRowIndex = i
@@ -756,7 +755,7 @@ Public Class frmCalendario
         ' iProcedencia_CAL in the other utilities.
         Dim FrmUtil As New frmCalendario_COPIAR
         Dim iRowActiva As Short = iRowCompe
-        iTipoCambio = 23
+        iTipoCambio = TIPO_CAMBIO_DUPLICAR
         FrmUtil.ShowDialog()
         ' The dialog makes each source it shows the active competition; the one chosen here is active again.
         iRowCompe = iRowActiva
@@ -765,8 +764,8 @@ Public Class frmCalendario
 
     Private Sub Util_CopiarFechasDeUnCalendarioAOtro_Click(sender As Object, e As EventArgs) Handles Util_CopiarFechasDeUnCalendarioAOtro.Click
         Dim FrmUtil As New frmCalendario_FECHAS_JORNADA
-        iProcedencia_CAL = 53
-        iTipoCambio = 21
+        iProcedencia_CAL = PROCEDE_FORM_COPIAR
+        iTipoCambio = TIPO_CAMBIO_FECHAS
         FrmUtil.ShowDialog()
 
     End Sub
@@ -829,7 +828,7 @@ Public Class frmCalendario
             Exit Sub
         End If
         Dim FrmUtil As New frmCalendario_FECHAS
-        iTipoCambio = 22
+        iTipoCambio = TIPO_CAMBIO_VUELTA
         FrmUtil.ShowDialog()
 
     End Sub
@@ -845,7 +844,7 @@ Public Class frmCalendario
             Exit Sub
         End If
         Dim FrmUtil As New frmCalendario_FECHAS
-        iTipoCambio = 24
+        iTipoCambio = TIPO_CAMBIO_JORNADA
         FrmUtil.ShowDialog()
 
     End Sub
@@ -930,7 +929,7 @@ Public Class frmCalendario
         End If
 
         Dim FrmUtil As New frmCalendario_FECHAS
-        iTipoCambio = 21
+        iTipoCambio = TIPO_CAMBIO_FECHAS
         FrmUtil.ShowDialog()
 
         ' The match grid is reloaded after the dialog closes, so it shows the changed dates and
@@ -941,7 +940,7 @@ Public Class frmCalendario
 
     Private Sub Util_ActualizarNombres_Click(sender As Object, e As EventArgs) Handles Util_ActualizarNombres.Click
         Select Case CodigoDeporte
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
 
             Case Else
                 Call Actualizar_Nombres()
@@ -952,7 +951,7 @@ Public Class frmCalendario
 
     Private Sub Util_ActualizarEstadios_Click(sender As Object, e As EventArgs) Handles Util_ActualizarEstadios.Click
         Select Case CodigoDeporte
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Call Actualizar_Estadios_Tenis()
 
             Case Else
@@ -971,7 +970,7 @@ Public Class frmCalendario
 
     Private Sub Util_CambiarFechasJornadasCompleta_Click(sender As Object, e As EventArgs) Handles Util_CambiarFechasJornadasCompleta.Click
 
-        iProcedencia_CAL = 51
+        iProcedencia_CAL = PROCEDE_FORM_MDI
         frmCal_JORNADA = New frmCalendario_FECHAS_JORNADA
         frmCal_JORNADA.ShowDialog()
         frmCal_JORNADA = Nothing
@@ -985,9 +984,9 @@ Public Class frmCalendario
     Public Sub ChkTodas_CheckedChanged()
 
         If chkTodas.Checked Then
-            Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, 7, "")
+            Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, ESTADO_COMPE_SI_FINALIZADO, "")
         Else
-            Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, 0, "")
+            Call Cargar_Competiciones_DataGrid(dgvCompe, CodigoDeporte, ESTADO_COMPE_NO_FINALIZADO, "")
         End If
 
 
@@ -1163,7 +1162,7 @@ Public Class frmCalendario
     Private Sub ActualizarPaiesJugadoresTenisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActualizarPaiesJugadoresTenisToolStripMenuItem.Click
 
         Select Case CodigoDeporte
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Call Actualizar_Paises_Tenis()
 
             Case Else
@@ -1323,32 +1322,32 @@ Public Class frmCalendario
 
     Private Sub Util_CambiarDirectoSIOPTA_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoSIOPTA.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 2, False)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_OPTA, False)
 
     End Sub
     Private Sub Util_CambiarDirectoNARRA_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoNARRA.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 3, False)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_NARRA, False)
 
     End Sub
     Private Sub Util_CambiarDirectoSIGECA_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoSIGECA.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 1, False)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_GARBETO, False)
 
     End Sub
     Private Sub Util_CambiarDirectoSIOPTA_JOR_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoSIOPTA_JOR.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 2, True)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_OPTA, True)
 
     End Sub
     Private Sub Util_CambiarDirectoSIGECA_JOR_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoSIGECA_JOR.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 1, True)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_GARBETO, True)
 
     End Sub
     Private Sub Util_CambiarDirectoNARRA_JOR_Click(sender As Object, e As EventArgs) Handles Util_CambiarDirectoNARRA_JOR.Click
 
-        Calendario_Actualizar_GSDirecto_TV(1, -1, 3, True)
+        Calendario_Actualizar_GSDirecto_TV(1, -1, GS_DIRECTO_SI_NARRA, True)
 
     End Sub
     ''' <summary>
@@ -1363,11 +1362,11 @@ Public Class frmCalendario
         ' A value outside 1 to 3, such as the -1 passed for TV changes, matches no case, so
         ' sDirecto keeps its initial value in the prompt and the log.
         Select Case iGSDirecto
-            Case 2
+            Case GS_DIRECTO_SI_OPTA
                 sDirecto = "SI OPTA"
-            Case 1
+            Case GS_DIRECTO_SI_GARBETO
                 sDirecto = "SI GARBETO"
-            Case 3
+            Case GS_DIRECTO_SI_NARRA
                 sDirecto = "SI GARBETO + Narración"
         End Select
 
@@ -1629,11 +1628,11 @@ Public Class frmCalendario
         Dim sDirecto As String = ""
         Dim sqlTmp As String
         Select Case iGSDirecto
-            Case 2
+            Case GS_DIRECTO_SI_OPTA
                 sDirecto = "SI OPTA"
-            Case 1
+            Case GS_DIRECTO_SI_GARBETO
                 sDirecto = "SI GARBETO"
-            Case 3
+            Case GS_DIRECTO_SI_NARRA
                 sDirecto = "SI GARBETO + Narración"
         End Select
 
