@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 Imports System.Data
 Imports System.Data.Odbc
-Imports TIMER_DAVIS = System.Threading
 
 Partial Public Class frmCalendario_CALEND
     Inherits System.Windows.Forms.Form
@@ -21,8 +20,8 @@ Partial Public Class frmCalendario_CALEND
         ' RELLENO DE TELEVISIONES
         sSQL = "SELECT * FROM Televisiones"
         ' Broadcasters are always filtered to class 1 and category 1.
-        sSQL += " WHERE idClase     = " & Trim(CStr(1))
-        sSQL += "   AND idCategoria = " & Trim(CStr(1))
+        sSQL += " WHERE idClase     = " & Trim(CStr(TV_CLASE_DIRECTOS))
+        sSQL += "   AND idCategoria = " & Trim(CStr(TV_CATEG_GECASPORT))
         sSQL += " ORDER BY nbTV"
 
         cbTV.Items.Clear()
@@ -50,10 +49,10 @@ Partial Public Class frmCalendario_CALEND
         cbDirecto.Items.Clear()
         ' The values are not in list order ("SI OPTA" is 2, "Narración" is 3), so match by value,
         ' never by position.
-        cbDirecto.Items.Add(New addLista("NO", 0, 0))
-        cbDirecto.Items.Add(New addLista("SI GECA", 1, 0))
-        cbDirecto.Items.Add(New addLista("SI GECA + Narración", 3, 0))
-        cbDirecto.Items.Add(New addLista("SI OPTA", 2, 0))
+        cbDirecto.Items.Add(New addLista("NO", GS_DIRECTO_NO, 0))
+        cbDirecto.Items.Add(New addLista("SI GECA", GS_DIRECTO_SI_GARBETO, 0))
+        cbDirecto.Items.Add(New addLista("SI GECA + Narración", GS_DIRECTO_SI_NARRA, 0))
+        cbDirecto.Items.Add(New addLista("SI OPTA", GS_DIRECTO_SI_OPTA, 0))
 
         ' RELLENO DE PUESTOS
         cbPuesto.Items.Clear()
@@ -81,7 +80,7 @@ Partial Public Class frmCalendario_CALEND
         labelFormato.Visible = False
 
         ' ENTRADA EN CALENDARIO DE DAVIS
-        If iProcedencia = 2 Then
+        If iProcedencia = OPC_FORM_CHILD Then
             Me.Text = "CALENDARIO " & UCase(sEquipoL_Davis) & "  -  " & UCase(sEquipoV_Davis)
             Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
             Me.MaximizeBox = False
@@ -126,8 +125,6 @@ Partial Public Class frmCalendario_CALEND
             GroupDobles.Enabled = True
             GroupLoc.Text = sEquipoL_Davis
             GroupVis.Text = sEquipoV_Davis
-            GroupLoc.Text = sEquipoL_Davis
-            GroupVis.Text = sEquipoV_Davis
 
             sPaisL_Davis_OK = sPaisL_Davis
             sPaisV_Davis_OK = sPaisV_Davis
@@ -136,16 +133,16 @@ Partial Public Class frmCalendario_CALEND
         ' SI ES UN TENIS O PADDLE
         Select Case CodigoDeporte
             ' This block only sets buttons; the labels and panels are set by the next Select.
-            Case 9, 10, 11, 109
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM
                 btnLocD.Visible = False
                 btnCambiar.Visible = False
                 btnTodosEstadios.Visible = False
 
-            Case 111
+            Case DEP_RALLY
                 btnLocD.Visible = False
                 btnCambiar.Visible = False
 
-            Case 211
+            Case DEP_DAKAR
                 btnLoc.Visible = False
                 btnLocD.Visible = False
                 btnCambiar.Visible = False
@@ -165,7 +162,7 @@ Partial Public Class frmCalendario_CALEND
 
         ' Runs after the Davis block, so a sport label replaces the team name in GroupLoc.
         Select Case CodigoDeporte
-            Case 9, 109 ' ESCALADA DEPORTIVA O DE VELOCIDAD
+            Case DEP_CIC_MAS, DEP_CIC_FEM
                 GroupLoc.Text = "Etapa"
                 GroupEst.Text = "Tipo etapa"
 
@@ -173,39 +170,39 @@ Partial Public Class frmCalendario_CALEND
                 GroupVis.Visible = False
                 labelFormato.Visible = True
 
-            Case 10, 11 ' TENIS o PÁDEL
+            Case DEP_MOT, DEP_AUT
                 GroupLoc.Text = "G.Premio"
                 GroupEst.Text = "Circuito"
                 GroupArb.Visible = False
                 GroupVis.Visible = False
 
-            Case 111 ' RALLYES MOTOR
+            Case DEP_RALLY ' RALLYES MOTOR
                 GroupLoc.Text = "Rally"
                 GroupEst.Text = "Recorrido"
                 GroupArb.Visible = False
                 GroupVis.Visible = False
 
-            Case 211
+            Case DEP_DAKAR
                 GroupLoc.Text = "Etapa"
 
                 GroupEst.Visible = False
                 GroupArb.Visible = False
                 GroupVis.Visible = False
 
-            Case 12, 112, 212 ' GOLF y MOTOS LOCALIDAD
+            Case DEP_TENIS_MAS, DEP_TENIS_FEM, DEP_TENIS_MIX
                 GroupArb.Visible = False
 
-            Case 19 ' RALLYES MOTOS
+            Case DEP_BAD_MAS
             ' These codes keep the default labels and all three panels.
-            Case 21 ' GOLF MASCULINO
-            Case 33 ' GOLF FEMENINO
-            Case 72 ' PÁDEL FEMENINO
-            Case 119 ' RALLYES MOTOS LOCALIDAD
-            Case 121 ' GOLF MASCULINO LOCALIDAD
-            Case 133 ' GOLF FEMENINO LOCALIDAD
-            Case 172 ' PÁDEL FEMENINO LOCALIDAD
-            Case 219 ' RALLYES MOTOS LOCALIDAD
-            Case 272 ' PÁDEL FEMENINO LOCALIDAD
+            Case DEP_BOX_MAS
+            Case DEP_JUD_MAS
+            Case DEP_PADEL_MAS
+            Case DEP_BAD_FEM
+            Case DEP_BOX_FEM
+            Case DEP_JUD_FEM
+            Case DEP_PADEL_FEM ' PÁDEL FEMENINO LOCALIDAD
+            Case DEP_BAD_MIX
+            Case DEP_PADEL_MIX
 
         End Select
 
@@ -223,7 +220,7 @@ Partial Public Class frmCalendario_CALEND
 
         ' Outside Davis entry the combos and match grid start empty; on Davis entry they keep what
         ' was loaded above.
-        If iProcedencia <> 2 Then
+        If iProcedencia <> OPC_FORM_CHILD Then
             cbJornadas.SelectedIndex = -1
             cbFases.SelectedIndex = -1
             cbGrupos.SelectedIndex = -1

@@ -14,7 +14,7 @@ Partial Public Class frmCalendario_CALEND
             ' For these sports the doubles option follows iDivisionCompe, and the group stays
             ' disabled so it cannot be changed here. Any value other than 1 or 2 leaves both
             ' options as they were.
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iDivisionCompe
                     Case 1
                         opcTenis1.Checked = True
@@ -39,7 +39,7 @@ Partial Public Class frmCalendario_CALEND
 
         ' These sports never load the team grid.
         Select Case CodigoDeporte
-            Case 9, 109, 211
+            Case DEP_CIC_MAS, DEP_CIC_FEM, DEP_DAKAR
 
             Case Else
                 Cargar_Deportistas_DataGrid(dgvEquipos)
@@ -47,14 +47,14 @@ Partial Public Class frmCalendario_CALEND
 
         If GroupEst.Visible Then
             Select Case CodigoDeporte
-                Case 10, 11, 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                Case DEP_MOT, DEP_AUT, DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                     Cargar_Combo_Estadios(888888, cbEstadios)
-                Case 9, 109
+                Case DEP_CIC_MAS, DEP_CIC_FEM
                     ' For these sports the venue combo is filled from concept list 11 rather than
                     ' from the venue table.
                     Cargar_Conceptos_Deportes_Combo(cbEstadios, 11, "0," & Trim(CodigoDeporte), "idConcepto", "", "-1")
                 Case Else
-                    If iTipoEquipos = 2 Then
+                    If iTipoEquipos = TIPO_SELECCIONES Then
                         Cargar_Combo_Estadios(999999, cbEstadios)
                     Else
                         Cargar_Combo_Estadios(0, cbEstadios)
@@ -65,7 +65,7 @@ Partial Public Class frmCalendario_CALEND
 
         If GroupArb.Visible Then
             Select Case CodigoDeporte
-                Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Case Else
                     Cargar_Combo_Arbitros(1, cbArbitros, cbArbitros1, cbArbitros2, cbArbitros3)
             End Select
@@ -75,20 +75,20 @@ Partial Public Class frmCalendario_CALEND
         ' Matches are reloaded only for these sports, and for the second group only when
         ' iTipoCompe is 8. Otherwise the grid stays empty after being cleared above.
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 Sacar_Partidos_Calendario(dgvPartidos, dgvEquipos, cbJornadas, cbFases, cbGrupos, cbFechaNBA, 1)
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iTipoCompe
-                    Case 8
+                    Case TIPO_RANKING
                         Sacar_Partidos_Calendario(dgvPartidos, dgvEquipos, cbJornadas, cbFases, cbGrupos, cbFechaNBA, 1)
                 End Select
 
         End Select
 
         Select Case CodigoDeporte
-            Case 19, 21, 33, 72, 119, 121, 133, 172, 219, 272
+            Case DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_BAD_MIX, DEP_PADEL_MIX
                 GrupoEqu.Enabled = True
-            Case 12, 112, 212
+            Case DEP_TENIS_MAS, DEP_TENIS_FEM, DEP_TENIS_MIX
                 GrupoEqu.Enabled = False
             Case Else
                 GrupoEqu.Enabled = True
@@ -121,11 +121,11 @@ Partial Public Class frmCalendario_CALEND
         If Comprobar_Datos_Entrada("M") = False Then Exit Sub
 
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iTipoCompe
                     ' Competition type 11 skips the venue comparison, so its venue is never
                     ' updated afterwards.
-                    Case 11
+                    Case TIPO_COPADAVIS
 
                     Case Else
                         If cbEstadios.SelectedIndex >= 0 Then
@@ -134,16 +134,16 @@ Partial Public Class frmCalendario_CALEND
                             ' The match row at iRowPartido is compared before saving. Column 27
                             ' holds its venue index, column 35 its live status and column 26 its
                             ' TV channel.
-                            If Trim(dgvPartidos.Item(27, iRowPartido).Value) <> Trim(iEst) Then bCamb = True
+                            If Trim(dgvPartidos.Item(COL_CAL_IDCAM, iRowPartido).Value) <> Trim(iEst) Then bCamb = True
 
                         End If
                 End Select
             ' Sports 111 and 211 are not listed, so bCamb stays False for them.
-            Case 9, 10, 11, 109
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM
                 iDir = -1
                 If cbDirecto.SelectedIndex >= 0 Then
                     iDir = Trim(cbDirecto.Items(cbDirecto.SelectedIndex).indice)
-                    If Trim(dgvPartidos.Item(35, iRowPartido).Value) <> Trim(iDir) Then bCamb = True
+                    If Trim(dgvPartidos.Item(COL_CAL_IDDTO, iRowPartido).Value) <> Trim(iDir) Then bCamb = True
 
                 End If
 
@@ -152,7 +152,7 @@ Partial Public Class frmCalendario_CALEND
                 If cbTV.SelectedIndex >= 0 Then
                     sTv = Trim(cbTV.Items(cbTV.SelectedIndex).nombre)
                     iTv = Trim(cbTV.Items(cbTV.SelectedIndex).indice)
-                    If Trim(dgvPartidos.Item(26, iRowPartido).Value) <> Trim(iTv) Then bCamb = True
+                    If Trim(dgvPartidos.Item(COL_CAL_IDTV, iRowPartido).Value) <> Trim(iTv) Then bCamb = True
                 End If
         End Select
         Grabar_Calendario("M")
@@ -160,11 +160,11 @@ Partial Public Class frmCalendario_CALEND
         ' The follow-up update runs only after the match itself has been saved.
         If bCamb Then
             Select Case CodigoDeporte
-                Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                     Call Actualizar_Estadios_Tenis_Eliminatorias(sEst, iEst)
-                Case 9, 10, 11
+                Case DEP_CIC_MAS, DEP_MOT, DEP_AUT
                     Call Actualizar_Directo_Television(iDir, iTv, sTv)
-                Case 109
+                Case DEP_CIC_FEM
 
                     Call Actualizar_Directo_Television(iDir, iTv, sTv)
             End Select

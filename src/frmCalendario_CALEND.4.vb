@@ -15,19 +15,9 @@ Partial Public Class frmCalendario_CALEND
     ' FUNCION GRABAR EL PARTIDO EN EL CALENDARIO. 
     '
     Public Function Grabar_Calendario(sMovimiento As String) As Boolean
-        Dim sCabeceraPrincipio As String
-        Dim scabeceraFinal As String
-        Dim sCabeceraCompleta As String
         Dim TablaTmp As DataTable
 
-        Dim iCampeonato As Integer
-
-        Dim iFase As Integer
-        Dim iJornada As Integer
-        Dim sCodFase As String
-
         Dim sql As String
-        Dim sql_Funcion As String
 
         '
         ' Sacamos fecha , hora  de modificaciones.
@@ -41,32 +31,15 @@ Partial Public Class frmCalendario_CALEND
 
         Dim idLocDavis As Integer             ' Sólo si es de DAVIS.
         Dim idVisDavis As Integer
-        Dim PuestoVis As Integer             ' Sólo si es Tenis Copa Davis.Promociones
-        Dim PuestoLoc As Integer
 
-        Dim NumeroFila As Integer
-        Dim Iniciado As Boolean
-        Dim bRetorno As Boolean
-
-        Dim arrArbitros As String
-        Dim ii As Integer
-        Dim CampActualizar As String
-        Dim iESTADOS_PARTIDO As Integer ' CAMBIAR ESTADO A PARTIDOS DAVIS. 
+        Dim sFechaAMD As String
         Dim sJornadaNBA_USA As String
-        Dim iTmp As Integer
-        Dim sFechaJornadaNBA As String
 
         Dim iCodLocal As Integer ' Código Global (EL DE SICLO). Obligatorio que sea así.
         Dim iCodVisit As Integer ' Código Global (EL DE SICLO). Obligatorio que sea así.
 
         Dim iIdCal As Integer ' identificador de la tabla Calendario que VAMOS A INSERTAR o MODIFICAR.
-        Dim idCalIns As Integer
-        Dim sCartuchoIdCalTV As String
 
-        Dim arrCad() As String
-        Dim idTeam As Integer
-        Dim i As Integer
-        Dim EstadoActual As Integer
         Dim bModifTV As Boolean
 
         '
@@ -86,12 +59,12 @@ Partial Public Class frmCalendario_CALEND
         ' Only procedencia 1 with type 11 uses CalendarioDavis. Everything else, including
         ' procedencia 2, stays on Calendario.
         Select Case iProcedencia
-            Case 1
+            Case OPC_FORM_MDI
                 Select Case iTipoCompe
-                    Case 11
+                    Case TIPO_COPADAVIS
                         sTablaCalendario = "CalendarioDavis"
                 End Select
-            Case 2 ' OPTA.
+            Case OPC_FORM_CHILD
         End Select
 
 
@@ -99,7 +72,7 @@ Partial Public Class frmCalendario_CALEND
             Case "A" ' ALTA PARTIDO.
                 ' Sacar ID Partido.
                 Select Case CodigoDeporte
-                    Case 9, 10, 11, 109, 111, 211
+                    Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                         iIdCal = Sacar_Maximo_id_Tabla_Calendario(sTablaCalendario, "idCal", iCompe_ACTIVA)
                     Case Else
                         iIdCal = Sacar_Maximo_id_Tabla_Calendario(sTablaCalendario, "idCal", iCompe_ACTIVA)
@@ -143,7 +116,7 @@ Partial Public Class frmCalendario_CALEND
             sql = sql & ",nbVis='" & FormatMysqlText(Trim(txtVis.Text)) & "'"
 
             ' Hoke y Futbol Sala - Puede venir idLoc vacio en funcion de que es el Local.
-            If iTipoCompe <> 7 Then
+            If iTipoCompe <> TIPO_ETAPAS Then
                 sql = sql & ",idLoc=" & ValorNumericoSql(txtCodLoc.Text)
                 sql = sql & ",idVis=" & ValorNumericoSql(txtCodVis.Text)
 
@@ -154,7 +127,7 @@ Partial Public Class frmCalendario_CALEND
 
                 Select Case CodigoDeporte
 
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
 
                         ' This runs after the idLoc taken from the code box, so the SET holds
                         ' idLoc twice. MySQL applies single-table assignments from left to right,
@@ -185,7 +158,7 @@ Partial Public Class frmCalendario_CALEND
 
                 End Select
             Else
-                If CodigoDeporte = 10 Or CodigoDeporte = 11 Or CodigoDeporte = 111 Then
+                If CodigoDeporte = DEP_MOT Or CodigoDeporte = DEP_AUT Or CodigoDeporte = DEP_RALLY Then
                     sql = sql & ",idLoc=" & ValorNumericoSql(txtCodLoc.Text)
                     idLocDavis = Trim(txtCodLoc.Text)
                 End If
@@ -219,7 +192,7 @@ Partial Public Class frmCalendario_CALEND
                     Select Case CodigoDeporte
                         ' For these sports the main code is stored as the team code as it stands,
                         ' with no combining.
-                        Case 212, 219, 272
+                        Case DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                             sql = sql & ",idEquipoLoc=" & Trim(idLocDavis)
                         Case Else
                             ' For each side this builds a single number from the two player codes:
@@ -236,7 +209,7 @@ Partial Public Class frmCalendario_CALEND
                     sql = sql & ",idEquipoVis=-1"
                 ElseIf idVisDavis > 0 Then
                     Select Case CodigoDeporte
-                        Case 212, 219, 272
+                        Case DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                             sql = sql & ",idEquipoVis=" & Trim(idVisDavis)
                         Case Else
                             sql = sql & ",idEquipoVis=" & Trim(CInt(Format(idVisDavis - CodigoDeporte * 1000000, "00000") & Format(CInt(Trim(txtCodVisD.Text)) - CodigoDeporte * 1000000, "00000")))
@@ -289,7 +262,7 @@ Partial Public Class frmCalendario_CALEND
             Select Case iTipoCompe
                 ' PuestoFinal is only kept for types 2, 6 and 11. Every other type is reset to 0
                 ' on each save.
-                Case 2, 6, 11
+                Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                     If cbPuesto.SelectedIndex >= 0 Then
                         sql = sql & ",PuestoFinal=" & Trim(cbPuesto.Items(cbPuesto.SelectedIndex).indice)
                     Else
@@ -337,22 +310,22 @@ Partial Public Class frmCalendario_CALEND
             End If
 
             Select Case iTipoCompe
-                Case 4
+                Case TIPO_NBA
 
                     ' For type 4 the round is only recalculated when the date or time box differs
                     ' from grid columns 5 and 6 of the current row. Otherwise Jornada and FechaNBA
                     ' keep their stored values.
-                    If Not (Trim(txtFecha.Text) = dgvPartidos.Item(5, iRowPartido).Value _
-                        And Trim(txtHora.Text) = dgvPartidos.Item(6, iRowPartido).Value) Then
+                    If Not (Trim(txtFecha.Text) = dgvPartidos.Item(COL_CAL_FEC, iRowPartido).Value _
+                        And Trim(txtHora.Text) = dgvPartidos.Item(COL_CAL_HOR, iRowPartido).Value) Then
                         '
                         ' Sacar Jornada de NBA automático.
                         '
-                        CampActualizar = Mid(txtFecha.Text, 7, 4) & Mid(txtFecha.Text, 4, 2) & Mid(txtFecha.Text, 1, 2)
+                        sFechaAMD = Mid(txtFecha.Text, 7, 4) & Mid(txtFecha.Text, 4, 2) & Mid(txtFecha.Text, 1, 2)
                         sJornadaNBA_USA = ""
 
                         ' sJornadaNBA_USA starts out empty. Whatever it holds after this call is
                         ' stored as FechaNBA.
-                        sql = sql & ",Jornada=" & Modulos_Calendario.Sacar_Jornada_NBA_USA(CampActualizar, txtHora.Text, CShort(TablaTmp.Rows(0)("Jornada")), sJornadaNBA_USA)
+                        sql = sql & ",Jornada=" & Modulos_Calendario.Sacar_Jornada_NBA_USA(sFechaAMD, txtHora.Text, CShort(TablaTmp.Rows(0)("Jornada")), sJornadaNBA_USA)
                         sql = sql & ",FechaNBA='" & sJornadaNBA_USA & "'"
 
                     End If
@@ -373,7 +346,7 @@ Partial Public Class frmCalendario_CALEND
 
             ' Por si acaso se ha importado Calendario de Hockey hielo.
             Select Case CodigoDeporte
-                Case 12, 112
+                Case DEP_TENIS_MAS, DEP_TENIS_FEM
                     sql = sql & ",usrAlta='M> " & Usr_Alta_Modif & "'"
             End Select
             sql = sql & " WHERE idCompe = " & Trim(iCompe_ACTIVA)
@@ -395,11 +368,11 @@ Partial Public Class frmCalendario_CALEND
             Select Case iTipoCompe
                 ' The table name "Calendario" is written out in full here. That is enough because
                 ' type 7 never selects CalendarioDavis, which is only used for type 11.
-                Case 7
+                Case TIPO_ETAPAS
                     If txtFecha.Text <> "" Then
                         ' Only the date is compared with grid column 5, so a change of time alone
                         ' does not update the test table.
-                        If txtFecha.Text <> dgvPartidos.Item(5, iRowPartido).Value Then
+                        If txtFecha.Text <> dgvPartidos.Item(COL_CAL_FEC, iRowPartido).Value Then
                             '
                             ' Leer nuevamente la tabla calendario, para obtener las jornadas de NBA (en caso de que sea USA).
                             '
@@ -445,7 +418,7 @@ Partial Public Class frmCalendario_CALEND
             sql = sql & ",Jornada"
             sql = sql & ",Grupo"
             sql = sql & ",CodFase"
-            If iTipoCompe <> 11 Then
+            If iTipoCompe <> TIPO_COPADAVIS Then
                 sql = sql & ",FechaNBA"
             End If
             sql = sql & ",usrAlta"
@@ -486,14 +459,14 @@ Partial Public Class frmCalendario_CALEND
             sJornadaNBA_USA = ""
 
             Select Case iTipoCompe
-                Case 1, 7, 8
+                Case TIPO_LIGA, TIPO_ETAPAS, TIPO_RANKING
                     ' Reading Items(SelectedIndex) needs a round to be selected, because index -1
                     ' raises ArgumentOutOfRangeException. Types 2, 6 and 11 also need a phase
                     ' selected.
                     sql = sql & "," & Trim(cbJornadas.Items(cbJornadas.SelectedIndex).indice)
                     sql = sql & ",''"
                     sql = sql & ",0"
-                Case 2, 6, 11
+                Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                     sql = sql & "," & Trim(cbJornadas.Items(cbJornadas.SelectedIndex).indice)
                     '
                     ' Grupos.
@@ -506,13 +479,13 @@ Partial Public Class frmCalendario_CALEND
                     End If
 
                     sql = sql & "," & Trim(cbFases.Items(cbFases.SelectedIndex).indice)
-                Case 4
+                Case TIPO_NBA
                     sJornadaNBA_USA = ""
                     ' NBA matches take their date from cbFechaNBA rather than txtFecha, and pass 0
                     ' as the current round.
-                    CampActualizar = cbFechaNBA.Items(cbFechaNBA.SelectedIndex).indice
+                    sFechaAMD = cbFechaNBA.Items(cbFechaNBA.SelectedIndex).indice
 
-                    sql = sql & "," & Trim(CStr(Sacar_Jornada_NBA_USA(CampActualizar, txtHora.Text, 0, sJornadaNBA_USA)))
+                    sql = sql & "," & Trim(CStr(Sacar_Jornada_NBA_USA(sFechaAMD, txtHora.Text, 0, sJornadaNBA_USA)))
                     sql = sql & ",''" ' Grupo.
                     sql = sql & ",0" ' Fase | CodFase.
                 Case Else
@@ -522,7 +495,7 @@ Partial Public Class frmCalendario_CALEND
             End Select
 
 
-            If iTipoCompe <> 11 Then
+            If iTipoCompe <> TIPO_COPADAVIS Then
                 sql = sql & ",'" & sJornadaNBA_USA & "'"
             End If
             sql = sql & ",'" & Usr_Alta_Modif & "'"
@@ -530,9 +503,9 @@ Partial Public Class frmCalendario_CALEND
             ' idCalDavis only gets idCal_Davis for procedencia 2 with type 11. Every other case
             ' stores 0.
             Select Case iProcedencia
-                Case 2
+                Case OPC_FORM_CHILD
                     Select Case iTipoCompe
-                        Case 11
+                        Case TIPO_COPADAVIS
 
                             sql = sql & "," & Trim(idCal_Davis)
                         Case Else
@@ -548,7 +521,7 @@ Partial Public Class frmCalendario_CALEND
 
             ' Por si hay que cambiar los valores de idLoc/idVis en Tenis los metemos en unas variables que quedan registradas y se mandan después en caso de haberlo.
 
-            If iTipoCompe <> 7 Then
+            If iTipoCompe <> TIPO_ETAPAS Then
                 ' The text is converted to Integer implicitly, so an empty or non-numeric code
                 ' raises InvalidCastException.
                 iCodLocal = Trim(txtCodLoc.Text)
@@ -558,7 +531,7 @@ Partial Public Class frmCalendario_CALEND
                 ' No habrá BYE BYE ni BYE Bayern.
                 '
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
 
                         If UCase(Trim(txtLoc.Text)) = "BYE" Then
                             iCodLocal = -1
@@ -583,7 +556,7 @@ Partial Public Class frmCalendario_CALEND
                 '
                 ' Sólo Hockey, Hockey Patines, Hockey Master en caso de BYE. Que no tienen GestBYE.
                 '
-                If CodigoDeporte = 10 Or CodigoDeporte = 11 Or CodigoDeporte = 111 Then
+                If CodigoDeporte = DEP_MOT Or CodigoDeporte = DEP_AUT Or CodigoDeporte = DEP_RALLY Then
                     iCodLocal = Trim(txtCodLoc.Text)
                 End If
 
@@ -610,7 +583,7 @@ Partial Public Class frmCalendario_CALEND
                     sql = sql & ",-1"
                 ElseIf iCodLocal > 0 Then
                     Select Case CodigoDeporte
-                        Case 212, 219, 272
+                        Case DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                             sql = sql & "," & Trim(CStr(iCodLocal))
                         Case Else
                             sql = sql & "," & Trim(CStr(CInt(Format(iCodLocal - CodigoDeporte * 1000000, "00000") &
@@ -625,7 +598,7 @@ Partial Public Class frmCalendario_CALEND
                     sql = sql & ",-1"
                 ElseIf iCodVisit > 0 Then
                     Select Case CodigoDeporte
-                        Case 212, 219, 272
+                        Case DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                             sql = sql & "," & Trim(CStr(iCodVisit))
                         Case Else
                             sql = sql & "," & Trim(CStr(CInt(Format(iCodVisit - CodigoDeporte * 1000000, "00000") &
@@ -689,7 +662,7 @@ Partial Public Class frmCalendario_CALEND
             ' PromoFinal.
             '
             Select Case iTipoCompe
-                Case 2, 6, 11
+                Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                     If cbPuesto.SelectedIndex >= 0 Then
                         sql = sql & "," & Trim(cbPuesto.Items(cbPuesto.SelectedIndex).indice)
                     Else
@@ -734,7 +707,7 @@ Partial Public Class frmCalendario_CALEND
 
 
             Select Case iTipoCompe
-                Case 7 ' Por partido entendemos que se da de Alta un partido y en un par de segundos, se hace el FROM-TO.
+                Case TIPO_ETAPAS ' Por partido entendemos que se da de Alta un partido y en un par de segundos, se hace el FROM-TO.
                     '
                     ' Leer nuevamente la tabla calendario, para obtener las jornadas de NBA (en caso de que sea USA).
                     '
@@ -773,9 +746,9 @@ Partial Public Class frmCalendario_CALEND
         ' Actualizar Estadio en Partidos C.Davis.
         '
         Select Case iProcedencia
-            Case 1
+            Case OPC_FORM_MDI
                 Select Case iTipoCompe
-                    Case 11
+                    Case TIPO_COPADAVIS
                         If cbEstadios.SelectedIndex >= 0 Then
                             Call Actualizar_Estadios_Tenis_CopaDavis(iIdCal, cbEstadios.Items(cbEstadios.SelectedIndex).indice)
                         End If
