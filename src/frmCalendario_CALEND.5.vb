@@ -1,5 +1,4 @@
 Imports System.Data.Odbc
-Imports VB = Microsoft.VisualBasic
 Partial Public Class frmCalendario_CALEND
     Inherits System.Windows.Forms.Form
 
@@ -120,8 +119,8 @@ Partial Public Class frmCalendario_CALEND
 
         Dim Local As Integer = 0
         Dim Visitante As Integer = 0
-        Dim Jugados As Integer = 0
-        Dim PenJug As Integer = 0
+        Dim TotalPartidos As Integer = 0
+        Dim JugadosOAplazados As Integer = 0
         Dim SinJug As Integer = 0
 
         Dim odbDataAdapter As OdbcDataAdapter
@@ -138,17 +137,17 @@ Partial Public Class frmCalendario_CALEND
             MsgBox(", sqltmp = " & sqlDATA & ". Err: " & ex.ToString)
             Exit Sub
         End Try
-        ' Jugados counts every row of the tie, whatever its state.
+        ' TotalPartidos counts every row of the tie, whatever its state.
         For Rw = 0 To objDataTable.Rows.Count - 1
             '* TODOS los Partidos de la eliminatoria
-            Jugados = Jugados + 1
+            TotalPartidos = TotalPartidos + 1
             ' Estado 7 counts as played, 0 as still awaiting a schedule, and 100 as postponed. Any
             ' other state adds only to the total, so a tie that has such rows can never reach
             ' state 7 or state 0.
             Select Case objDataTable.Rows(Rw).Item("Estado")
                 Case 7
                     'JUGADO
-                    PenJug = PenJug + 1
+                    JugadosOAplazados = JugadosOAplazados + 1
                     ' The score is kept from the side of sPaisLoc. When the row's home country is
                     ' sPaisLoc, "L" is a point for Local. Otherwise the roles are swapped, so "V"
                     ' is a point for Local. Example: two matching rows won "L" and one swapped row
@@ -174,7 +173,7 @@ Partial Public Class frmCalendario_CALEND
                     SinJug = SinJug + 1
                 Case 100
                     'APLAZADO
-                    PenJug = PenJug + 1
+                    JugadosOAplazados = JugadosOAplazados + 1
             End Select
         Next Rw
         objDataTable = Nothing
@@ -199,13 +198,13 @@ Partial Public Class frmCalendario_CALEND
             sqlDATA = "UPDATE CalendarioDavis SET "
             sqlDATA = sqlDATA & "ResLoc=" & Trim(Local)
             sqlDATA = sqlDATA & ",ResVis=" & Trim(Visitante)
-            ' Played and postponed rows both add to PenJug. So idEstado is 7 when every row is
+            ' Played and postponed rows both add to JugadosOAplazados. So idEstado is 7 when every row is
             ' played or postponed, 0 when no row has a schedule, and 1 for a mix. Example: 5 rows,
             ' 3 played and 2 at state 0, gives 5/3/2 and idEstado 1. An empty tie gives 0 = 0 and
             ' therefore 7.
-            If Jugados = PenJug Then
+            If TotalPartidos = JugadosOAplazados Then
                 sqlDATA = sqlDATA & ",idEstado=7"
-            ElseIf Jugados = SinJug Then
+            ElseIf TotalPartidos = SinJug Then
                 sqlDATA = sqlDATA & ",idEstado=0"
             Else
                 sqlDATA = sqlDATA & ",idEstado=1"
@@ -232,7 +231,7 @@ Partial Public Class frmCalendario_CALEND
         'CONTROL JORNADA LIGAS
         Select Case iTipoCompe
             ' League types need a round, either picked in the combo or typed.
-            Case 1, 7, 8
+            Case TIPO_LIGA, TIPO_ETAPAS, TIPO_RANKING
                 If cbJornadas.SelectedIndex < 0 Then
                     If Trim(txtJor.Text) = "" Then
                         MsgBox("DEBE INTRIDUCIR JORNADA", MsgBoxStyle.Exclamation, "")
@@ -240,7 +239,7 @@ Partial Public Class frmCalendario_CALEND
                     End If
                 End If
 
-            Case 2, 6, 11
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                 '***************************************
                 '**  TENIS 
                 If cbFases.SelectedIndex < 0 Then
@@ -278,9 +277,9 @@ Partial Public Class frmCalendario_CALEND
 
         'validar Jornadas repetidas en cada Fase
         Select Case iTipoCompe
-            Case 7, 8
+            Case TIPO_ETAPAS, TIPO_RANKING
                 Select Case CodigoDeporte
-                    Case 13, 113
+                    Case DEP_ATL_MAS, DEP_ATL_FEM
                         'NBA 
                     Case Else
                         ' For types 7 and 8, except sport codes 13 and 113, adding a round already
@@ -288,7 +287,7 @@ Partial Public Class frmCalendario_CALEND
                         If sTipo = "A" Then
                             Dim ii As Integer
                             For ii = 0 To dgvPartidos.Rows.Count - 1
-                                If dgvPartidos(0, ii).Value = cbJornadas.Items(cbJornadas.SelectedIndex).indice Then
+                                If dgvPartidos(COL_CAL_JOR, ii).Value = cbJornadas.Items(cbJornadas.SelectedIndex).indice Then
                                     MsgBox("YA EXISTE LA JORNADA " & Trim(cbJornadas.Items(cbJornadas.SelectedIndex).indice), MsgBoxStyle.Exclamation, "")
                                     Exit Function
                                 End If
@@ -297,14 +296,14 @@ Partial Public Class frmCalendario_CALEND
                 End Select
         End Select
 
-        If iTipoCompe = 7 Then
+        If iTipoCompe = TIPO_ETAPAS Then
             'Automovilismo
             If Trim(txtLoc.Text) = "" Then
                 MsgBox("DEBE INTRODUCIR " & GroupLoc.Text, MsgBoxStyle.Exclamation, "")
                 Exit Function
             End If
             Select Case CodigoDeporte
-                Case 9, 109
+                Case DEP_CIC_MAS, DEP_CIC_FEM
                     ' UCase makes the "KM" and "CRONO" checks case-insensitive. Stage indice 1 to
                     ' 3 also requires "CRONO" in the name.
                     If InStr(UCase(txtLoc.Text), "KM") = 0 Then
@@ -350,10 +349,10 @@ Partial Public Class frmCalendario_CALEND
 
         '---------------------------------------------------------
         'COPA DÄVIS
-        If iTipoCompe = 11 Then
+        If iTipoCompe = TIPO_COPADAVIS Then
             ' For national teams, each player with a positive code must belong to the country
             ' fixed for that side of the tie.
-            If iProcedencia = 2 Then
+            If iProcedencia = OPC_FORM_CHILD Then
                 'EQUIPOS NACIONALES
                 'CONTROL PAIS JUGADOR LOCAL
                 If CInt(txtCodLoc.Text) > 0 Then
@@ -372,7 +371,7 @@ Partial Public Class frmCalendario_CALEND
         End If
 
         '---------------------------------------------------------
-        If iTipoCompe = 4 Then
+        If iTipoCompe = TIPO_NBA Then
             ' Type 4 takes its date from cbFechaNBA, and the date is mandatory. Other types may
             ' leave date and time blank, but whatever is typed must pass the day-month-year check
             ' with "-" and 10 characters.
@@ -407,7 +406,7 @@ Partial Public Class frmCalendario_CALEND
                 Select Case CodigoDeporte
                     ' For these sport codes a stadium is demanded only when both teams are set.
                     ' For the rest it is demanded as soon as the home team is set.
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         If CInt(txtCodLoc.Text) > 0 And CInt(txtCodVis.Text) > 0 Then
                             MsgBox("DEBE ELEGIR EL " & UCase(GroupEst.Text), MsgBoxStyle.Exclamation, "")
                             Exit Function

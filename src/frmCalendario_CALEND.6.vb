@@ -1,6 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Math
-
 Partial Public Class frmCalendario_CALEND
     Inherits System.Windows.Forms.Form
 
@@ -11,30 +8,30 @@ Partial Public Class frmCalendario_CALEND
     Sub Colocar_Datos_Equipos(ByVal iNro As Short)
         ' Cells 1, 2 and 3 hold the name, code and country, and a doubles pair is stored as two
         ' entries joined by " # ". All three cells must split into the same number of parts, or
-        ' the Cod1 and Cod2 lookups fail. An empty cell value makes ToString throw here.
-        Dim Cod() As String = Split(dgvEquipos.Rows(indDGV).Cells(1).Value.ToString, " # ") 'nombre_equipos
-        Dim Cod1() As String = Split(dgvEquipos.Rows(indDGV).Cells(2).Value.ToString, " # ") 'codigo_equipos
-        Dim Cod2() As String = Split(dgvEquipos.Rows(indDGV).Cells(3).Value.ToString, " # ") 'pais_equipos
+        ' the Codigos and Paises lookups fail. An empty cell value makes ToString throw here.
+        Dim Nombres() As String = Split(dgvEquipos.Rows(indDGV).Cells(COL_EQU_NOM).Value.ToString, " # ") 'nombre_equipos
+        Dim Codigos() As String = Split(dgvEquipos.Rows(indDGV).Cells(COL_EQU_COD).Value.ToString, " # ") 'codigo_equipos
+        Dim Paises() As String = Split(dgvEquipos.Rows(indDGV).Cells(COL_EQU_PAI).Value.ToString, " # ") 'pais_equipos
 
         Select Case iNro
             Case 1
-                txtLoc.Text = Cod(0)
-                txtCodLoc.Text = Cod1(0)
-                txtPaisLoc.Text = Cod2(0)
+                txtLoc.Text = Nombres(0)
+                txtCodLoc.Text = Codigos(0)
+                txtPaisLoc.Text = Paises(0)
                 ' For a single team, the partner fields are left as they were, not cleared.
-                If Cod.Length = 2 Then
-                    txtLocD.Text = Cod(1)
-                    txtCodLocD.Text = Cod1(1)
-                    txtPaisLocD.Text = Cod2(1)
+                If Nombres.Length = 2 Then
+                    txtLocD.Text = Nombres(1)
+                    txtCodLocD.Text = Codigos(1)
+                    txtPaisLocD.Text = Paises(1)
                 End If
             Case 2
-                txtVis.Text = Cod(0)
-                txtCodVis.Text = Cod1(0)
-                txtPaisVis.Text = Cod2(0)
-                If Cod.Length = 2 Then
-                    txtVisD.Text = Cod(1)
-                    txtCodVisD.Text = Cod1(1)
-                    txtPaisVisD.Text = Cod2(1)
+                txtVis.Text = Nombres(0)
+                txtCodVis.Text = Codigos(0)
+                txtPaisVis.Text = Paises(0)
+                If Nombres.Length = 2 Then
+                    txtVisD.Text = Nombres(1)
+                    txtCodVisD.Text = Codigos(1)
+                    txtPaisVisD.Text = Paises(1)
                 End If
         End Select
 
@@ -43,36 +40,36 @@ Partial Public Class frmCalendario_CALEND
             Case 11
                 ' A single team goes only into the partner slot, so a doubles side can be built
                 ' from two separate rows. A pair overwrites both slots.
-                Select Case Cod.Length
+                Select Case Nombres.Length
                     Case 1
-                        txtLocD.Text = Cod(0)
-                        txtCodLocD.Text = Cod1(0)
-                        txtPaisLocD.Text = Cod2(0)
+                        txtLocD.Text = Nombres(0)
+                        txtCodLocD.Text = Codigos(0)
+                        txtPaisLocD.Text = Paises(0)
                     Case 2
-                        txtLoc.Text = Cod(0)
-                        txtCodLoc.Text = Cod1(0)
-                        txtPaisLoc.Text = Cod2(0)
+                        txtLoc.Text = Nombres(0)
+                        txtCodLoc.Text = Codigos(0)
+                        txtPaisLoc.Text = Paises(0)
 
-                        txtLocD.Text = Cod(1)
-                        txtCodLocD.Text = Cod1(1)
-                        txtPaisLocD.Text = Cod2(1)
+                        txtLocD.Text = Nombres(1)
+                        txtCodLocD.Text = Codigos(1)
+                        txtPaisLocD.Text = Paises(1)
                 End Select
 
 
             Case 22
-                Select Case Cod.Length
+                Select Case Nombres.Length
                     Case 1
-                        txtVisD.Text = Cod(0)
-                        txtCodVisD.Text = Cod1(0)
-                        txtPaisVisD.Text = Cod2(0)
+                        txtVisD.Text = Nombres(0)
+                        txtCodVisD.Text = Codigos(0)
+                        txtPaisVisD.Text = Paises(0)
                     Case 2
-                        txtVis.Text = Cod(0)
-                        txtCodVis.Text = Cod1(0)
-                        txtPaisVis.Text = Cod2(0)
+                        txtVis.Text = Nombres(0)
+                        txtCodVis.Text = Codigos(0)
+                        txtPaisVis.Text = Paises(0)
 
-                        txtVisD.Text = Cod(1)
-                        txtCodVisD.Text = Cod1(1)
-                        txtPaisVisD.Text = Cod2(1)
+                        txtVisD.Text = Nombres(1)
+                        txtCodVisD.Text = Codigos(1)
+                        txtPaisVisD.Text = Paises(1)
                 End Select
 
         End Select
@@ -84,7 +81,7 @@ Partial Public Class frmCalendario_CALEND
                 ' The stadium list follows the home team, so it is reloaded only for iNro 1, and
                 ' only after txtCodLoc has been set above.
                 If GroupEst.Visible = True Then
-                    If iTipoEquipos = 2 Then Exit Sub
+                    If iTipoEquipos = TIPO_SELECCIONES Then Exit Sub
 
                     Dim teIden As Object
                     If cbFases.Enabled = True Then
@@ -92,14 +89,14 @@ Partial Public Class frmCalendario_CALEND
                             teIden = cbFases.Items(cbFases.SelectedIndex).indice2
                             ' This condition is true only when indice2 is 1, and then the stadium
                             ' list is kept.
-                            If Not (teIden = 2 OrElse teIden = 3 OrElse teIden = 6) AndAlso teIden = 1 Then Exit Sub
+                            If Not (teIden = TIPO_FASE_ELIMINATORIAS_2P OrElse teIden = TIPO_FASE_LIGA OrElse teIden = TIPO_FASE_PLAYOFF) AndAlso teIden = TIPO_FASE_ELIMINATORIAS_1P Then Exit Sub
                         End If
                     End If
 
 
                     ' For these sport codes the stadium list is never reloaded from here.
                     Select Case CodigoDeporte
-                        Case 9, 10, 11, 12, 19, 21, 33, 72, 109, 111, 112, 119, 121, 133, 172, 211, 212, 219, 272
+                        Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_CIC_FEM, DEP_RALLY, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_DAKAR, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                             Exit Sub
                     End Select
                     Cargar_Combo_Estadios(txtCodLoc.Text, cbEstadios)
@@ -163,7 +160,7 @@ Partial Public Class frmCalendario_CALEND
         txtJor.Text = ""
         txtCodFas.Text = ""
         ' For competition type 4 the date is kept, so it carries over to the next match entered.
-        If iTipoCompe <> 4 Then
+        If iTipoCompe <> TIPO_NBA Then
             txtFecha.Text = ""
         End If
 
@@ -189,7 +186,7 @@ Partial Public Class frmCalendario_CALEND
         btnModificar.Enabled = False
         btnInicializar.Enabled = False
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 btnAceptar.Enabled = True
                 GrupoEqu.Enabled = True
             Case Else
@@ -198,12 +195,12 @@ Partial Public Class frmCalendario_CALEND
         End Select
 
         Select Case iTipoCompe
-            Case 7
+            Case TIPO_ETAPAS
                 btnInicializar.Enabled = False
                 ' Clearing the matchday raises cbJornadas_SelectedIndexChanged. That handler
                 ' returns at once for type 7, so Limpiar_Campos is not re-entered.
                 cbJornadas.SelectedIndex = -1
-            Case 2, 6, 11
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
             Case Else
                 btnInicializar.Enabled = False
         End Select
@@ -212,7 +209,6 @@ Partial Public Class frmCalendario_CALEND
     End Sub
     ''--------------------------FASES--------------------------------------
     Private Sub cbFases_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbFases.SelectedIndexChanged
-        Dim enableEq As Boolean = GrupoEqu.Enabled
 
         ' Fires with -1 when the list is reset. Nothing is loaded until a phase is actually
         ' chosen.
@@ -249,9 +245,9 @@ Partial Public Class frmCalendario_CALEND
         End If
 
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iTipoCompe
-                    Case 11 'Los partidos de los play off no tienen jornadas
+                    Case TIPO_COPADAVIS 'Los partidos de los play off no tienen jornadas
                         ' Play-off phases below indice 10 have no matchdays, so the swap button is
                         ' hidden.
                         If cbFases.SelectedItem.indice < 10 Then
@@ -263,9 +259,9 @@ Partial Public Class frmCalendario_CALEND
         ' phase.
         Limpiar_Campos()
         Select Case iTipoCompe
-            Case 2, 6, 11
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                 Select Case iTipoFase
-                    Case 2
+                    Case TIPO_FASE_ELIMINATORIAS_2P
                 End Select
         End Select
 
@@ -370,7 +366,7 @@ Partial Public Class frmCalendario_CALEND
     ''' </summary>
     Private Sub cbJornadas_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbJornadas.SelectedIndexChanged
         Select Case iTipoCompe
-            Case 7 'Play Off
+            Case TIPO_ETAPAS
                 Exit Sub
         End Select
         If cbJornadas.SelectedIndex < 0 Then Exit Sub

@@ -19,44 +19,43 @@ Partial Public Class frmCalendario_CALEND
         ' when the row has a second home code in column 24.
         If iDivisionCompe = 2 Then
             Select Case CodigoDeporte
-                Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                     opcTenis2.Checked = True
             End Select
         Else
-            If CInt(dgvPartidos(24, f).Value) > 0 Then
+            If CInt(dgvPartidos(COL_CAL_IDLOC2, f).Value) > 0 Then
                 opcTenis2.Checked = True
             End If
         End If
 
-        txtLoc.Text = Trim(dgvPartidos(43, f).Value)
-        txtLocD.Text = Trim(dgvPartidos(45, f).Value)
-        txtPaisLoc.Text = Trim(dgvPartidos(47, f).Value)
-        txtPaisLocD.Text = Trim(dgvPartidos(49, f).Value)
+        txtLoc.Text = Trim(dgvPartidos(COL_CAL_LOC1, f).Value)
+        txtLocD.Text = Trim(dgvPartidos(COL_CAL_LOC2, f).Value)
+        txtPaisLoc.Text = Trim(dgvPartidos(COL_CAL_PAISL1, f).Value)
+        txtPaisLocD.Text = Trim(dgvPartidos(COL_CAL_PAISL2, f).Value)
 
-        txtCodLoc.Text = Trim(dgvPartidos(22, f).Value)
-        txtCodLocD.Text = Trim(dgvPartidos(24, f).Value)
+        txtCodLoc.Text = Trim(dgvPartidos(COL_CAL_IDLOC, f).Value)
+        txtCodLocD.Text = Trim(dgvPartidos(COL_CAL_IDLOC2, f).Value)
 
-        txtVis.Text = Trim(dgvPartidos(44, f).Value)
-        txtVisD.Text = Trim(dgvPartidos(46, f).Value)
-        txtPaisVis.Text = Trim(dgvPartidos(48, f).Value)
-        txtPaisVisD.Text = Trim(dgvPartidos(50, f).Value)
+        txtVis.Text = Trim(dgvPartidos(COL_CAL_VIS1, f).Value)
+        txtVisD.Text = Trim(dgvPartidos(COL_CAL_VIS2, f).Value)
+        txtPaisVis.Text = Trim(dgvPartidos(COL_CAL_PAISV1, f).Value)
+        txtPaisVisD.Text = Trim(dgvPartidos(COL_CAL_PAISV2, f).Value)
 
-        txtCodVis.Text = Trim(dgvPartidos(23, f).Value)
-        txtCodVisD.Text = Trim(dgvPartidos(25, f).Value)
+        txtCodVis.Text = Trim(dgvPartidos(COL_CAL_IDVIS, f).Value)
+        txtCodVisD.Text = Trim(dgvPartidos(COL_CAL_IDVIS2, f).Value)
 
-        txtFecha.Text = Trim(dgvPartidos(5, f).Value)
-        txtHora.Text = Trim(dgvPartidos(6, f).Value)
-        txtPOP.Text = Trim(dgvPartidos(34, f).Value)
+        txtFecha.Text = Trim(dgvPartidos(COL_CAL_FEC, f).Value)
+        txtHora.Text = Trim(dgvPartidos(COL_CAL_HOR, f).Value)
+        txtPOP.Text = Trim(dgvPartidos(COL_CAL_IDPOP, f).Value)
 
-        txtIdCal.Text = Trim(dgvPartidos(21, f).Value)
-        txtIdCalOP.Text = Trim(dgvPartidos(36, f).Value)
-        txtIdCalSDAPI.Text = Trim(dgvPartidos(52, f).Value)
-        txtOrden.Text = Trim(dgvPartidos(20, f).Value)
-        txtNombrePar.Text = Trim(dgvPartidos(37, f).Value)
-        txtCodFas.Text = Trim(dgvPartidos(33, f).Value)
+        txtIdCal.Text = Trim(dgvPartidos(COL_CAL_IDCAL, f).Value)
+        txtIdCalOP.Text = Trim(dgvPartidos(COL_CAL_IDCALOP, f).Value)
+        txtIdCalSDAPI.Text = Trim(dgvPartidos(COL_CAL_IDCALSDAPI, f).Value)
+        txtOrden.Text = Trim(dgvPartidos(COL_CAL_ORD, f).Value)
+        txtNombrePar.Text = Trim(dgvPartidos(COL_CAL_NOMPAR, f).Value)
+        txtCodFas.Text = Trim(dgvPartidos(COL_CAL_IDFAS, f).Value)
 
-        txtJor.Text = Trim(dgvPartidos(0, f).Value)
-        Trim(dgvPartidos(1, f).Value)
+        txtJor.Text = Trim(dgvPartidos(COL_CAL_JOR, f).Value)
 
         Dim i As Short
 
@@ -64,17 +63,17 @@ Partial Public Class frmCalendario_CALEND
         ' blank instead of keeping the last selection.
         cbEstadios.SelectedIndex = -1
         For i = 0 To cbEstadios.Items.Count - 1
-            If cbEstadios.Items(i).indice = Trim(dgvPartidos(27, f).Value) Then
+            If cbEstadios.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDCAM, f).Value) Then
                 cbEstadios.SelectedIndex = i
                 Exit For
             End If
         Next
         ' The venue combo is reloaded and searched again only when the row names a venue that was
         ' not found. A value of "0" means there is no venue and skips the reload.
-        If (cbEstadios.SelectedIndex) = -1 AndAlso dgvPartidos(27, f).Value <> "0" Then
+        If (cbEstadios.SelectedIndex) = -1 AndAlso dgvPartidos(COL_CAL_IDCAM, f).Value <> "0" Then
             Cargar_Combo_Estadios(888888, cbEstadios)
             For i = 0 To cbEstadios.Items.Count - 1
-                If cbEstadios.Items(i).indice = Trim(dgvPartidos(27, f).Value) Then
+                If cbEstadios.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDCAM, f).Value) Then
                     cbEstadios.SelectedIndex = i
                     Exit For
                 End If
@@ -83,17 +82,17 @@ Partial Public Class frmCalendario_CALEND
 
         cbArbitros.SelectedIndex = -1
         For i = 0 To cbArbitros.Items.Count - 1
-            If cbArbitros.Items(i).indice = Trim(dgvPartidos(28, f).Value) Then
+            If cbArbitros.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDARB, f).Value) Then
                 cbArbitros.SelectedIndex = i
                 Exit For
             End If
         Next
         ' The fallback reload refills all four referee combos, so it must run before the assistant
         ' combos below are searched.
-        If (cbArbitros.SelectedIndex) = -1 AndAlso Trim(dgvPartidos(9, f).Value) <> "" Then
+        If (cbArbitros.SelectedIndex) = -1 AndAlso Trim(dgvPartidos(COL_CAL_ARB, f).Value) <> "" Then
             Cargar_Combo_Arbitros(2, cbArbitros, cbArbitros1, cbArbitros2, cbArbitros3)
             For i = 0 To cbArbitros.Items.Count - 1
-                If cbArbitros.Items(i).indice = Trim(dgvPartidos(28, f).Value) Then
+                If cbArbitros.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDARB, f).Value) Then
                     cbArbitros.SelectedIndex = i
                     Exit For
                 End If
@@ -102,21 +101,21 @@ Partial Public Class frmCalendario_CALEND
 
         cbArbitros1.SelectedIndex = -1
         For i = 0 To cbArbitros1.Items.Count - 1
-            If cbArbitros1.Items(i).indice = Trim(dgvPartidos(29, f).Value) Then
+            If cbArbitros1.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDARB1, f).Value) Then
                 cbArbitros1.SelectedIndex = i
                 Exit For
             End If
         Next
         cbArbitros2.SelectedIndex = -1
         For i = 0 To cbArbitros2.Items.Count - 1
-            If cbArbitros2.Items(i).indice = Trim(dgvPartidos(30, f).Value) Then
+            If cbArbitros2.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDARB2, f).Value) Then
                 cbArbitros2.SelectedIndex = i
                 Exit For
             End If
         Next
         cbArbitros3.SelectedIndex = -1
         For i = 0 To cbArbitros3.Items.Count - 1
-            If cbArbitros3.Items(i).indice = Trim(dgvPartidos(31, f).Value) Then
+            If cbArbitros3.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDARB3, f).Value) Then
                 cbArbitros3.SelectedIndex = i
                 Exit For
             End If
@@ -124,7 +123,7 @@ Partial Public Class frmCalendario_CALEND
 
         cbDirecto.SelectedIndex = -1
         For i = 0 To cbDirecto.Items.Count - 1
-            If cbDirecto.Items(i).indice = Trim(dgvPartidos(35, f).Value) Then
+            If cbDirecto.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDDTO, f).Value) Then
                 cbDirecto.SelectedIndex = i
                 Exit For
             End If
@@ -132,7 +131,7 @@ Partial Public Class frmCalendario_CALEND
 
         cbTV.SelectedIndex = -1
         For i = 0 To cbTV.Items.Count - 1
-            If cbTV.Items(i).indice = Trim(dgvPartidos(26, f).Value) Then
+            If cbTV.Items(i).indice = Trim(dgvPartidos(COL_CAL_IDTV, f).Value) Then
                 cbTV.SelectedIndex = i
                 Exit For
             End If
@@ -140,7 +139,7 @@ Partial Public Class frmCalendario_CALEND
 
         cbPuesto.SelectedIndex = -1
         For i = 0 To cbPuesto.Items.Count - 1
-            If cbPuesto.Items(i).indice = Trim(dgvPartidos(18, f).Value) Then
+            If cbPuesto.Items(i).indice = Trim(dgvPartidos(COL_CAL_PTO, f).Value) Then
                 cbPuesto.SelectedIndex = i
                 Exit For
             End If
@@ -151,10 +150,10 @@ Partial Public Class frmCalendario_CALEND
         btnAceptar.Enabled = False
 
         Select Case iTipoCompe
-            Case 7
+            Case TIPO_ETAPAS
                 cbJornadas.SelectedIndex = -1
                 For i = 0 To cbJornadas.Items.Count - 1
-                    If cbJornadas.Items(i).indice = Trim(dgvPartidos(0, f).Value) Then
+                    If cbJornadas.Items(i).indice = Trim(dgvPartidos(COL_CAL_JOR, f).Value) Then
                         cbJornadas.SelectedIndex = i
                         Exit For
                     End If
@@ -162,13 +161,13 @@ Partial Public Class frmCalendario_CALEND
         End Select
 
         Select Case iTipoCompe
-            Case 2, 6, 11
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                 btnInicializar.Enabled = True
-            Case 7
+            Case TIPO_ETAPAS
                 btnInicializar.Enabled = False
                 cbJornadas.SelectedIndex = -1
                 For i = 0 To cbJornadas.Items.Count - 1
-                    If cbJornadas.Items(i).indice = Trim(dgvPartidos(0, f).Value) Then
+                    If cbJornadas.Items(i).indice = Trim(dgvPartidos(COL_CAL_JOR, f).Value) Then
                         cbJornadas.SelectedIndex = i
                         Exit For
                     End If
@@ -179,12 +178,12 @@ Partial Public Class frmCalendario_CALEND
 
         ' Detail screens open only for a click on column 4, and only from the top-level form.
         Select Case c
-            Case 4
+            Case COL_CAL_PRU
                 Select Case iProcedencia
-                    Case 1
+                    Case OPC_FORM_MDI
 
                         Select Case iTipoCompe
-                            Case 7
+                            Case TIPO_ETAPAS
                                 Dim fpru As New frmCalendario_PRUEBAS
                                 ' The test screen receives the match id through iIdCalPru, so it
                                 ' must be set before ShowDialog.
@@ -192,7 +191,7 @@ Partial Public Class frmCalendario_CALEND
                                 fpru.ShowDialog()
                                 fpru.Dispose()
 
-                            Case 11
+                            Case TIPO_COPADAVIS
                                 If cbEstadios.SelectedIndex < 0 Then
                                     MsgBox("DEBE DE ELEGIR UN ESTADIO", MsgBoxStyle.Exclamation, "")
                                     ' Exiting here also skips enabling GrupoEqu, btnEliminar and
@@ -211,7 +210,7 @@ Partial Public Class frmCalendario_CALEND
                                 ' here, and the code and order text fields must hold integers, or
                                 ' CInt throws.
                                 iFase_Davis = cbFases.Items(cbFases.SelectedIndex).indice
-                                sGrupo_Davis = Trim(dgvPartidos(1, f).Value)
+                                sGrupo_Davis = Trim(dgvPartidos(COL_CAL_GRU, f).Value)
                                 sPaisL_Davis = txtPaisLoc.Text
                                 sPaisV_Davis = txtPaisVis.Text
                                 sEquipoL_Davis = txtLoc.Text
@@ -226,10 +225,10 @@ Partial Public Class frmCalendario_CALEND
                                 ' While the nested copy of this form is open, iProcedencia is 2,
                                 ' so a column-4 click inside it opens nothing, because only 1 is
                                 ' handled below. It is set back to 1 once ShowDialog returns.
-                                iProcedencia = 2
+                                iProcedencia = OPC_FORM_CHILD
                                 f2.ShowDialog()
                                 f2.Dispose()
-                                iProcedencia = 1
+                                iProcedencia = OPC_FORM_MDI
                         End Select
                 End Select
         End Select
@@ -307,7 +306,7 @@ Partial Public Class frmCalendario_CALEND
         ' The next phase's TFases decides where the teams come from. Types 1, 2 and 6 use calendar
         ' rows with a Clf mark, and type 3 uses the standings.
         Select Case tfase
-            Case 1 To 2, 6
+            Case TIPO_FASE_ELIMINATORIAS_1P To TIPO_FASE_ELIMINATORIAS_2P, TIPO_FASE_PLAYOFF
 
                 sqltmp = "SELECT * FROM Calendario "
                 sqltmp = sqltmp & " WHERE idCompe = ?"
@@ -340,13 +339,13 @@ Partial Public Class frmCalendario_CALEND
                         ' for 'V'.
                         Select Case dttmp.Rows(i).Item("Clf")
                             Case "L"
-                                dgvEquipos(1, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbLoc"))
-                                dgvEquipos(2, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idLoc"))
-                                dgvEquipos(3, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("PaisLoc"))
+                                dgvEquipos(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbLoc"))
+                                dgvEquipos(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idLoc"))
+                                dgvEquipos(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("PaisLoc"))
                             Case "V"
-                                dgvEquipos(1, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbVis"))
-                                dgvEquipos(2, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idVis"))
-                                dgvEquipos(3, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("PaisVis"))
+                                dgvEquipos(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbVis"))
+                                dgvEquipos(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idVis"))
+                                dgvEquipos(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("PaisVis"))
                         End Select
                     End If
                 Next i
@@ -356,7 +355,7 @@ Partial Public Class frmCalendario_CALEND
             ' Case 3 has no body, so it falls out of the Select into the standings queries below.
             ' Types 1, 2 and 6 return after listing calendar rows, and every other type returns
             ' with nothing listed.
-            Case 3
+            Case TIPO_FASE_LIGA
             Case 4, 5
                 Exit Sub
             Case Else
@@ -422,9 +421,9 @@ Partial Public Class frmCalendario_CALEND
 
         For i = 0 To dttmp.Rows.Count - 1
             dgvEquipos.Rows.Add()
-            dgvEquipos(1, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbEquipo"))
-            dgvEquipos(2, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idEquipo"))
-            dgvEquipos(3, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("Pais"))
+            dgvEquipos(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("nbEquipo"))
+            dgvEquipos(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("idEquipo"))
+            dgvEquipos(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(dttmp.Rows(i)("Pais"))
         Next
 
     End Sub

@@ -38,9 +38,9 @@ Partial Public Class frmCalendario_CALEND
 
         sql = "SELECT * FROM Calendario"
         Select Case iProcedencia
-            Case 1
+            Case OPC_FORM_MDI
                 Select Case iTipoCompe
-                    Case 11 : sql = "SELECT * FROM CalendarioDavis"
+                    Case TIPO_COPADAVIS : sql = "SELECT * FROM CalendarioDavis"
                 End Select
         End Select
         sql += " WHERE idCompe   = " & Trim(iCompe_ACTIVA)
@@ -72,40 +72,39 @@ Partial Public Class frmCalendario_CALEND
             ' Clf picks which side's team is listed. A row with any other value adds nothing.
             If tbl_tmp2.Rows(i).Item("Clf") = "L" Then
                 dgvEquipos.Rows.Add()
-                dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbLoc"))
-                dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idLoc"))
-                dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisLoc"))
+                dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbLoc"))
+                dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idLoc"))
+                dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisLoc"))
 
                 Select Case CodigoDeporte
                     ' For these CodigoDeporte values with iDivisionCompe 2, both members of a side
                     ' go into one row joined by " # ", for example "A # B".
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         If iDivisionCompe = 2 Then
-                            dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("nbLoc2"))
-                            dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("idLoc2"))
-                            dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("PaisLoc2"))
+                            dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("nbLoc2"))
+                            dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("idLoc2"))
+                            dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisLoc")) & " # " & Trim(tbl_tmp2.Rows(i).Item("PaisLoc2"))
                         End If
                 End Select
             End If
             If tbl_tmp2.Rows(i).Item("Clf") = "V" Then
                 dgvEquipos.Rows.Add()
-                dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbVis"))
-                dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idVis"))
-                dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisVis"))
+                dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbVis"))
+                dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idVis"))
+                dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisVis"))
 
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         If iDivisionCompe = 2 Then
-                            dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("nbVis2"))
-                            dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("idVis2"))
-                            dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("PaisVis2"))
+                            dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("nbVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("nbVis2"))
+                            dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("idVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("idVis2"))
+                            dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp2.Rows(i).Item("PaisVis")) & " # " & Trim(tbl_tmp2.Rows(i).Item("PaisVis2"))
                         End If
                 End Select
             End If
         Next
 
         tbl_tmp2 = Nothing
-        Exit Sub
     End Sub
 
     Private Sub btnMasArbitros_Click(sender As Object, e As EventArgs) Handles btnMasArbitros.Click
@@ -133,11 +132,11 @@ Partial Public Class frmCalendario_CALEND
         For i = 0 To dgvEquipos.Rows.Count - 1
             ' This is a case-insensitive prefix match on the name column. An empty search matches
             ' the first row.
-            If UCase(Mid(dgvEquipos.Rows(i).Cells(1).Value.ToString, 1, ln)) = UCase(Trim(txtBuscar.Text)) Then
+            If UCase(Mid(dgvEquipos.Rows(i).Cells(COL_EQU_NOM).Value.ToString, 1, ln)) = UCase(Trim(txtBuscar.Text)) Then
                 Try
                     dgvEquipos.FirstDisplayedScrollingRowIndex = i
                     ' Mono only stores that index; moving the current cell is what scrolls the row into view.
-                    dgvEquipos.CurrentCell = dgvEquipos.Item(1, i)
+                    dgvEquipos.CurrentCell = dgvEquipos.Item(COL_EQU_NOM, i)
                     dgvEquipos.ClearSelection()
                     Exit For
                 Catch
@@ -158,7 +157,7 @@ Partial Public Class frmCalendario_CALEND
 
         ' These competition types refuse the reset.
         Select Case iTipoCompe
-            Case 1, 4, 7, 8, 10
+            Case TIPO_LIGA, TIPO_NBA, TIPO_ETAPAS, TIPO_RANKING, TIPO_QUINIELA
                 MsgBox("EN ESTE TIPO DE COMPETICIÓN NO SE PUEDEN 'VACIAR' LOS PARTIDOS", vbExclamation, "")
                 Exit Sub
         End Select
@@ -166,14 +165,14 @@ Partial Public Class frmCalendario_CALEND
         Dim TablaDavis As Boolean = False
         Dim tabla_tmp As String = "Calendario"
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 Select Case iProcedencia
-                    Case 1
+                    Case OPC_FORM_MDI
                         tabla_tmp = "CalendarioDavis"
                         ' With iProcedencia 1 only the table changes; ids and names keep the plain
                         ' format because TablaDavis stays False.
                         TablaDavis = False
-                    Case 2
+                    Case OPC_FORM_CHILD
                         TablaDavis = True
                 End Select
 
@@ -199,7 +198,7 @@ Partial Public Class frmCalendario_CALEND
 
         SiNo = MsgBox("EL PARTIDO SE QUEDARÁ CON EL FORMATO: " & Chr(13) & Chr(13) & CodClf & "01" & " - " & CodClf & "02" & Chr(13) & Chr(13) & "¿ DESEA VACIAR EL PARTIDO ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
         ' A MsgBox result of 7 is No.
-        If SiNo = 7 Then Exit Sub
+        If SiNo = MsgBoxResult.No Then Exit Sub
 
         sql = "SELECT * FROM " & tabla_tmp
         sql += " WHERE idCal  = ?"
@@ -223,17 +222,17 @@ Partial Public Class frmCalendario_CALEND
             ' can be assigned again. Negative placeholder ids are not listed.
             If tbl_tmp.Rows(0).Item("idLoc") > 0 Then
                 dgvEquipos.Rows.Add()
-                dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbLoc"))
-                dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idLoc"))
-                dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisLoc"))
+                dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbLoc"))
+                dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idLoc"))
+                dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisLoc"))
 
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         If tbl_tmp.Rows(0).Item("idLoc2") > 0 Then
                             dgvEquipos.Rows.Add()
-                            dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbLoc2"))
-                            dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idLoc2"))
-                            dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisLoc2"))
+                            dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbLoc2"))
+                            dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idLoc2"))
+                            dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisLoc2"))
                         End If
                 End Select
             End If
@@ -260,17 +259,17 @@ Partial Public Class frmCalendario_CALEND
 
             If tbl_tmp.Rows(0).Item("idVis") > 0 Then
                 dgvEquipos.Rows.Add()
-                dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbVis"))
-                dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idVis"))
-                dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisVis"))
+                dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbVis"))
+                dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idVis"))
+                dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisVis"))
 
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         If tbl_tmp.Rows(0).Item("idVis2") > 0 Then
                             dgvEquipos.Rows.Add()
-                            dgvEquipos.Item(1, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbVis2"))
-                            dgvEquipos.Item(2, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idVis2"))
-                            dgvEquipos.Item(3, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisVis2"))
+                            dgvEquipos.Item(COL_EQU_NOM, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("nbVis2"))
+                            dgvEquipos.Item(COL_EQU_COD, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("idVis2"))
+                            dgvEquipos.Item(COL_EQU_PAI, dgvEquipos.Rows.Count - 1).Value = Trim(tbl_tmp.Rows(0).Item("PaisVis2"))
                         End If
                 End Select
             End If
@@ -291,7 +290,7 @@ Partial Public Class frmCalendario_CALEND
             sql += ",idEstadio=0"
 
             Select Case CodigoDeporte
-                Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+                Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                     sql += ",nbLoc2=''"
                     sql += ",nbVis2=''"
                     sql += ",idLoc2=0"
@@ -302,7 +301,7 @@ Partial Public Class frmCalendario_CALEND
 
             ' Referees are removed before the UPDATE runs, so a failed UPDATE still leaves the
             ' match without referees.
-            BorrarArbitrosDeUnPartido(Trim(iCompe_ACTIVA), Trim(txtIdCal.Text))
+            BorrarArbitrosDeUnPartido(iCompe_ACTIVA, Trim(txtIdCal.Text))
 
             ' idCal must stay the only "?" marker. ODBC binds markers by position, and every SET
             ' value is concatenated into the text.
@@ -352,15 +351,15 @@ Partial Public Class frmCalendario_CALEND
         Dim sql As String
 
         SiNo = MsgBox("¿ DESEA DARLO DE BAJA DEL CALENDARIO ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "")
-        If SiNo = 7 Then Exit Sub
+        If SiNo = MsgBoxResult.No Then Exit Sub
 
         ' The table is chosen by the same rule as the listing: CalendarioDavis only for
         ' iProcedencia 1 with iTipoCompe 11.
         sql = "DELETE FROM Calendario"
         Select Case iProcedencia
-            Case 1
+            Case OPC_FORM_MDI
                 Select Case iTipoCompe
-                    Case 11 : sql = "DELETE FROM CalendarioDavis"
+                    Case TIPO_COPADAVIS : sql = "DELETE FROM CalendarioDavis"
                 End Select
         End Select
         sql += " WHERE idCompe = " & Trim(iCompe_ACTIVA)
@@ -389,12 +388,12 @@ Partial Public Class frmCalendario_CALEND
             MsgBox("sql = " & Trim(sql) & ", Err: " & ex.ToString)
             Exit Sub
         End Try
-        BorrarArbitrosDeUnPartido(Trim(iCompe_ACTIVA), Trim(txtIdCal.Text))
+        BorrarArbitrosDeUnPartido(iCompe_ACTIVA, Trim(txtIdCal.Text))
 
         ' For these sports the round numbering must be redone by hand. The same warning is shown
         ' twice, with a prompt in between.
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 MsgBox("TIENES QUE CAMBIAR EL NÚMERO DE JORNADAS EN LA COMPETICIÓN Y REORDENAR LA NUMERACION DE LAS JORNADAS" & Chr(13) & Chr(13) & "Y HACER LOS CAMBIOS ANTES DE ENVIAR LOS XML (TODOS, INCLUIDO PRF)", vbInformation, "")
                 MsgBox("¿ TE HAS FIJADO EN EL MENSAJE ANTERIOR ?" & Chr(13) & Chr(13) & "POR SI ACASO, TE LO VUELVO A ENSEÑAR", vbExclamation, "")
                 MsgBox("TIENES QUE CAMBIAR EL NÚMERO DE JORNADAS EN LA COMPETICIÓN Y REORDENAR LA NUMERACION DE LAS JORNADAS" & Chr(13) & Chr(13) & "Y HACER LOS CAMBIOS ANTES DE ENVIAR LOS XML (TODOS, INCLUIDO PRF)", vbInformation, "")

@@ -12,7 +12,7 @@ Partial Public Class frmCalendario_CALEND
 
         ' A status of 7 in column 51 of the current row marks the match as finished, and the swap
         ' is refused. With no current row there is no stored match to check.
-        If dgvPartidos.CurrentCell IsNot Nothing AndAlso dgvPartidos.Item(51, dgvPartidos.CurrentCell.RowIndex).Value = 7 Then
+        If dgvPartidos.CurrentCell IsNot Nothing AndAlso dgvPartidos.Item(COL_CAL_IDEST, dgvPartidos.CurrentCell.RowIndex).Value = 7 Then
             MsgBox("ESTE PARTIDO ESTÁ FINALIZADO, NO SE PUEDE CAMBIAR", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -71,9 +71,6 @@ Partial Public Class frmCalendario_CALEND
 
     Private Sub cbDirecto_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDirecto.SelectedIndexChanged
 
-        Dim iIndice As Integer
-
-        iIndice = cbDirecto.SelectedIndex
 
     End Sub
 
@@ -91,7 +88,7 @@ Partial Public Class frmCalendario_CALEND
 
         Select Case iTipoCompe
 
-            Case 2, 6, 11 'OLIMPICOS, MUNDIALES
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS 'OLIMPICOS, MUNDIALES
                 ' The first phase (index 0) always loads the full list. Later phases use
                 ' chkClasificados to choose between the previous round's qualifiers and the full
                 ' list.
@@ -99,8 +96,8 @@ Partial Public Class frmCalendario_CALEND
                     Select Case CodigoDeporte
                         ' For these sport codes, the list is only reloaded when iProcedencia is 1.
                         ' Otherwise dgvEquipos keeps its current rows.
-                        Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
-                            If iProcedencia = 1 Then
+                        Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
+                            If iProcedencia = OPC_FORM_MDI Then
                                 If Me.chkClasificados.Checked = True Then
                                     Sacar_Clasificados_Ronda_Anterior_Jugadores()
                                 Else
@@ -177,7 +174,7 @@ Partial Public Class frmCalendario_CALEND
         If cbEstadios.SelectedIndex > -1 Then
             Select Case CodigoDeporte
                 ' Only these sport codes take the home country from the stadium's indice2.
-                Case 10, 11, 111
+                Case DEP_MOT, DEP_AUT, DEP_RALLY
                     txtPaisLoc.Text = cbEstadios.SelectedItem.indice2
             End Select
         End If
