@@ -148,7 +148,7 @@ Module Modulos_Calendario
         Dim sSql As String
 
         Select Case CodigoDeporte
-            Case 9, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                 ' Every event of the entry except idPruebaUnico 0 gets the same Fecha, passed as
                 ' given without reformatting.
                 sSql = "UPDATE CalendarioPruebas"
@@ -164,7 +164,7 @@ Module Modulos_Calendario
                 Catch ex As Exception
                     MsgBox("sql = " + Trim(sSql) + ", Err: " + ex.ToString())
                 End Try
-            Case 10, 11
+            Case DEP_MOT, DEP_AUT
                 ' Unlike the save routine, this template query keeps rows with idPruebaUnico 0, so
                 ' those events are re-dated too.
                 sSql = "SELECT * FROM CalendarioPruebasPlantilla"
@@ -270,32 +270,32 @@ Module Modulos_Calendario
         End Try
         For i = 0 To dt.Rows.Count - 1
             dgvCalendario.Rows.Add()
-            dgvCalendario.Item(3, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
-            dgvCalendario.Item(4, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
+            dgvCalendario.Item(COL_CAL_BUS_LOC, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
+            dgvCalendario.Item(COL_CAL_BUS_VIS, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
 
             ' A result is shown only for idEstado 7, here and in the child rows below.
             If (dt.Rows(i).Item("idEstado") = 7) Then
-                dgvCalendario.Item(6, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("ResLoc")) + "-" + Trim(dt.Rows(i).Item("ResVis"))
+                dgvCalendario.Item(COL_CAL_BUS_RES, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("ResLoc")) + "-" + Trim(dt.Rows(i).Item("ResVis"))
             End If
             If Not IsDBNull(dt.Rows(i).Item("Fecha")) Then
                 If Trim(dt.Rows(i).Item("Fecha")) <> "" Then
-                    dgvCalendario.Item(5, dgvCalendario.Rows.Count - 1).Value = Formatear_Fechas(dt.Rows(i).Item("Fecha"), "AMD", "D-M-A")
+                    dgvCalendario.Item(COL_CAL_BUS_FEC, dgvCalendario.Rows.Count - 1).Value = Formatear_Fechas(dt.Rows(i).Item("Fecha"), "AMD", "D-M-A")
                 End If
             End If
             If (dt.Rows(i).Item("CodFase") > 0) Then
-                dgvCalendario.Item(1, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
-                dgvCalendario.Item(0, dgvCalendario.Rows.Count - 1).Value = Trim(Array_Titulos_Fases(dt.Rows(i).Item("CodFase")))
+                dgvCalendario.Item(COL_CAL_BUS_GRU, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
+                dgvCalendario.Item(COL_CAL_BUS_FAS, dgvCalendario.Rows.Count - 1).Value = Trim(Array_Titulos_Fases(dt.Rows(i).Item("CodFase")))
             End If
-            dgvCalendario.Item(2, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Jornada"))
+            dgvCalendario.Item(COL_CAL_BUS_JOR, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Jornada"))
             If Not IsDBNull(dt.Rows(i).Item("Orden")) Then
-                dgvCalendario.Item(7, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Orden"))
+                dgvCalendario.Item(COL_CAL_BUS_ORD, dgvCalendario.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Orden"))
             End If
-            dgvCalendario.Item(8, dgvCalendario.Rows.Count - 1).Value = Array_Estados(dt.Rows(i).Item("idEstado"))
+            dgvCalendario.Item(COL_CAL_BUS_EST, dgvCalendario.Rows.Count - 1).Value = Array_Estados(dt.Rows(i).Item("idEstado"))
 
             ' For iTipoCompe 11 the main rows come from CalendarioDavis. Each one is shaded and
             ' followed by its unshaded Calendario rows, linked through idCalDavis.
             Select Case iTipoCompe
-                Case 11
+                Case TIPO_COPADAVIS
                     dgvCalendario.Rows(dgvCalendario.Rows.Count - 1).DefaultCellStyle.BackColor = Color.LemonChiffon
                     sSql = "SELECT * FROM Calendario"
                     sSql = sSql + " WHERE idCompe = " + Trim(iCompe_ACTIVA)
@@ -311,14 +311,14 @@ Module Modulos_Calendario
                     End Try
                     For j = 0 To dt1.Rows.Count - 1
                         dgvCalendario.Rows.Add()
-                        dgvCalendario.Item(3, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbLoc"))
-                        dgvCalendario.Item(4, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbVis"))
+                        dgvCalendario.Item(COL_CAL_BUS_LOC, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbLoc"))
+                        dgvCalendario.Item(COL_CAL_BUS_VIS, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("nbVis"))
                         If (dt1.Rows(j).Item("idEstado") = 7) Then
-                            dgvCalendario.Item(6, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("ResLoc")) + "-" + Trim(dt1.Rows(j).Item("ResVis"))
+                            dgvCalendario.Item(COL_CAL_BUS_RES, dgvCalendario.Rows.Count - 1).Value = Trim(dt1.Rows(j).Item("ResLoc")) + "-" + Trim(dt1.Rows(j).Item("ResVis"))
                         End If
                         If Not IsDBNull(dt1.Rows(j).Item("Fecha")) Then
                             If Trim(dt1.Rows(j).Item("Fecha")) <> "" Then
-                                dgvCalendario.Item(5, dgvCalendario.Rows.Count - 1).Value = Formatear_Fechas(dt1.Rows(j).Item("Fecha"), "AMD", "D-M-A")
+                                dgvCalendario.Item(COL_CAL_BUS_FEC, dgvCalendario.Rows.Count - 1).Value = Formatear_Fechas(dt1.Rows(j).Item("Fecha"), "AMD", "D-M-A")
                             End If
                         End If
 
@@ -332,16 +332,16 @@ Module Modulos_Calendario
             ' Only the first row decides. When its phase cell was left unset (CodFase 0), the
             ' phase and group columns are hidden for the whole grid and the team columns widen
             ' from 200 to 290.
-            If dgvCalendario.Item(0, 0).Value <> "" Then
-                dgvCalendario.Columns(0).Visible = True
-                dgvCalendario.Columns(1).Visible = True
-                dgvCalendario.Columns(3).Width = 200
-                dgvCalendario.Columns(4).Width = 200
+            If dgvCalendario.Item(COL_CAL_BUS_FAS, 0).Value <> "" Then
+                dgvCalendario.Columns(COL_CAL_BUS_FAS).Visible = True
+                dgvCalendario.Columns(COL_CAL_BUS_GRU).Visible = True
+                dgvCalendario.Columns(COL_CAL_BUS_LOC).Width = 200
+                dgvCalendario.Columns(COL_CAL_BUS_VIS).Width = 200
             Else
-                dgvCalendario.Columns(0).Visible = False
-                dgvCalendario.Columns(1).Visible = False
-                dgvCalendario.Columns(3).Width = 290
-                dgvCalendario.Columns(4).Width = 290
+                dgvCalendario.Columns(COL_CAL_BUS_FAS).Visible = False
+                dgvCalendario.Columns(COL_CAL_BUS_GRU).Visible = False
+                dgvCalendario.Columns(COL_CAL_BUS_LOC).Width = 290
+                dgvCalendario.Columns(COL_CAL_BUS_VIS).Width = 290
             End If
             dgvCalendario.Item(0, 0).Selected = False
         Else
@@ -362,7 +362,7 @@ Module Modulos_Calendario
         sSql = "UPDATE Calendario"
 
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 sSql = "UPDATE CalendarioDavis"
         End Select
         sSql = sSql + " SET idEstado=" + Trim(iEstadoNew)
@@ -438,7 +438,7 @@ Module Modulos_Calendario
         sSql = "SELECT * FROM Calendario"
 
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 sSql = "SELECT * FROM CalendarioDavis"
         End Select
 
@@ -537,18 +537,18 @@ Module Modulos_Calendario
 
         If codequ1 >= 0 AndAlso codequ2 >= 0 Then
             Select Case iDep
-                Case 1, 101 'Futbol
+                Case DEP_FUT_MAS, DEP_FUT_FEM 'Futbol
                     sCP = "POP_"
                     ' Example: iCom 123, fase 2, jornada 7 and teams 45 and 9 give
                     ' "POP_00123_02_07_00045_00009". The formats only set minimum widths, so a
                     ' jornada of 123 prints all three digits and the code grows.
                     sCP = sCP + String.Format("{0:00000}", iCom) + "_" + String.Format("{0:00}", iFase) + "_" + String.Format("{0:00}", iJor) + "_" + String.Format("{0:00000}", codequ1) + "_" + String.Format("{0:00000}", codequ2)
-                Case 9, 10, 11, 109 'Baloncesto
+                Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM
                     sCP = "POB_"
                     ' Only competition and jornada go in, so every match of a jornada in these
                     ' sports gets the same code, such as "POB_00123_07".
                     sCP = sCP + String.Format("{0:00000}", iCom) + "_" + String.Format("{0:00}", iJor)
-                Case 12, 19, 72, 112, 119, 172, 212, 219, 272 'MotoGP, Formula1, Golf
+                Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                     sCP = "POB_"
                     ' idCal replaces the teams here, giving "POB_00123_02_07_00456" for idCal 456.
                     sCP = sCP + String.Format("{0:00000}", iCom) + "_" + String.Format("{0:00}", iFase) + "_" + String.Format("{0:00}", iJor) + "_" + String.Format("{0:00000}", idCal)
@@ -582,9 +582,9 @@ Module Modulos_Calendario
         For i = 0 To CShort((dataGrid.ColumnCount - 1))
             dataGrid.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Next i
-        dataGrid.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-        dataGrid.Columns(0).Width = 40
-        dataGrid.Columns(0).Visible = False
+        dataGrid.Columns(COL_EQU_NOM).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        dataGrid.Columns(COL_EQU_CHK).Width = 40
+        dataGrid.Columns(COL_EQU_CHK).Visible = False
 
         Select Case Nivel_Usuario
             Case 99, 1000
@@ -624,7 +624,7 @@ Module Modulos_Calendario
     Public Sub Sacar_Partidos_Calendario_Cabeceras(dataGrid As DataGridView)
         'Cabeceras Datagrid con los partidos del Calendario y con todas las columnas para poder cargar los datos.
 
-        Dim ColumnaBoton(70) As DataGridViewColumn
+        Dim ColumnaBoton(COL_CAL_NUM_COLUMNAS) As DataGridViewColumn
         Dim i As Short, j As Short
 
         If dataGrid.ColumnCount > 0 Then
@@ -642,8 +642,8 @@ Module Modulos_Calendario
         dataGrid.AllowUserToOrderColumns = False
 
         ' Creates 71 columns, c0 to c70. Column 4, headed Calendario, is the only button column.
-        For i = 0 To 70
-            If i = 4 Then
+        For i = 0 To COL_CAL_NUM_COLUMNAS
+            If i = COL_CAL_PRU Then
                 ColumnaBoton(i) = New DataGridViewButtonColumn
             Else
                 ColumnaBoton(i) = New DataGridViewTextBoxColumn
@@ -653,108 +653,108 @@ Module Modulos_Calendario
         Next i
         dataGrid.Columns.AddRange(ColumnaBoton)
 
-        dataGrid.Columns(0).HeaderText = "Jor."
-        dataGrid.Columns(1).HeaderText = "Gru."
-        dataGrid.Columns(2).HeaderText = "Local"
-        dataGrid.Columns(3).HeaderText = "Visitante"
-        dataGrid.Columns(5).HeaderText = "Fecha"
-        dataGrid.Columns(6).HeaderText = "Hora"
-        dataGrid.Columns(7).HeaderText = "TV"
-        dataGrid.Columns(8).HeaderText = "Estadio"
-        dataGrid.Columns(9).HeaderText = "Árbitro"
-        dataGrid.Columns(4).HeaderText = "Calendario"
-        dataGrid.Columns(11).HeaderText = "Estado"
-        dataGrid.Columns(51).HeaderText = "id Estado"
-        dataGrid.Columns(12).HeaderText = "Resultado"
-        dataGrid.Columns(13).HeaderText = "Árbitro1"
-        dataGrid.Columns(14).HeaderText = "Árbitro2"
-        dataGrid.Columns(15).HeaderText = "Árbitro3"
-        dataGrid.Columns(21).HeaderText = "id CAL"
-        dataGrid.Columns(22).HeaderText = "id Loc"
-        dataGrid.Columns(23).HeaderText = "id Vis"
-        dataGrid.Columns(24).HeaderText = "id Loc2"
-        dataGrid.Columns(25).HeaderText = "id Vis2"
-        dataGrid.Columns(26).HeaderText = "id TV"
-        dataGrid.Columns(27).HeaderText = "id Estadio"
-        dataGrid.Columns(28).HeaderText = "id Árbitro"
-        dataGrid.Columns(29).HeaderText = "id Árb1"
-        dataGrid.Columns(30).HeaderText = "id Árb2"
-        dataGrid.Columns(31).HeaderText = "id Árb3"
-        dataGrid.Columns(16).HeaderText = "Pais Loc"
-        dataGrid.Columns(17).HeaderText = "Pais Vis"
-        dataGrid.Columns(49).HeaderText = "Pais Loc2"
-        dataGrid.Columns(50).HeaderText = "Pais Vis2"
-        dataGrid.Columns(10).HeaderText = "Directo"
-        dataGrid.Columns(18).HeaderText = "Puesto"
-        dataGrid.Columns(19).HeaderText = "Enviado"
-        dataGrid.Columns(20).HeaderText = "Orden"
-        dataGrid.Columns(32).HeaderText = "Grupo"
-        dataGrid.Columns(33).HeaderText = "Fase"
-        dataGrid.Columns(34).HeaderText = "xml Directo"
-        dataGrid.Columns(35).HeaderText = "id Directo"
-        dataGrid.Columns(36).HeaderText = "idCal Opta"
-        dataGrid.Columns(38).HeaderText = "idCal original"
-        dataGrid.Columns(52).HeaderText = "idCal SDAPI"
+        dataGrid.Columns(COL_CAL_JOR).HeaderText = "Jor."
+        dataGrid.Columns(COL_CAL_GRU).HeaderText = "Gru."
+        dataGrid.Columns(COL_CAL_LOC).HeaderText = "Local"
+        dataGrid.Columns(COL_CAL_VIS).HeaderText = "Visitante"
+        dataGrid.Columns(COL_CAL_FEC).HeaderText = "Fecha"
+        dataGrid.Columns(COL_CAL_HOR).HeaderText = "Hora"
+        dataGrid.Columns(COL_CAL_TV).HeaderText = "TV"
+        dataGrid.Columns(COL_CAL_CAM).HeaderText = "Estadio"
+        dataGrid.Columns(COL_CAL_ARB).HeaderText = "Árbitro"
+        dataGrid.Columns(COL_CAL_PRU).HeaderText = "Calendario"
+        dataGrid.Columns(COL_CAL_EST).HeaderText = "Estado"
+        dataGrid.Columns(COL_CAL_IDEST).HeaderText = "id Estado"
+        dataGrid.Columns(COL_CAL_GOLES).HeaderText = "Resultado"
+        dataGrid.Columns(COL_CAL_ARB1).HeaderText = "Árbitro1"
+        dataGrid.Columns(COL_CAL_ARB2).HeaderText = "Árbitro2"
+        dataGrid.Columns(COL_CAL_ARB3).HeaderText = "Árbitro3"
+        dataGrid.Columns(COL_CAL_IDCAL).HeaderText = "id CAL"
+        dataGrid.Columns(COL_CAL_IDLOC).HeaderText = "id Loc"
+        dataGrid.Columns(COL_CAL_IDVIS).HeaderText = "id Vis"
+        dataGrid.Columns(COL_CAL_IDLOC2).HeaderText = "id Loc2"
+        dataGrid.Columns(COL_CAL_IDVIS2).HeaderText = "id Vis2"
+        dataGrid.Columns(COL_CAL_IDTV).HeaderText = "id TV"
+        dataGrid.Columns(COL_CAL_IDCAM).HeaderText = "id Estadio"
+        dataGrid.Columns(COL_CAL_IDARB).HeaderText = "id Árbitro"
+        dataGrid.Columns(COL_CAL_IDARB1).HeaderText = "id Árb1"
+        dataGrid.Columns(COL_CAL_IDARB2).HeaderText = "id Árb2"
+        dataGrid.Columns(COL_CAL_IDARB3).HeaderText = "id Árb3"
+        dataGrid.Columns(COL_CAL_PAISL).HeaderText = "Pais Loc"
+        dataGrid.Columns(COL_CAL_PAISV).HeaderText = "Pais Vis"
+        dataGrid.Columns(COL_CAL_PAISL2).HeaderText = "Pais Loc2"
+        dataGrid.Columns(COL_CAL_PAISV2).HeaderText = "Pais Vis2"
+        dataGrid.Columns(COL_CAL_DTO).HeaderText = "Directo"
+        dataGrid.Columns(COL_CAL_PTO).HeaderText = "Puesto"
+        dataGrid.Columns(COL_CAL_ENV).HeaderText = "Enviado"
+        dataGrid.Columns(COL_CAL_ORD).HeaderText = "Orden"
+        dataGrid.Columns(COL_CAL_IDGRU).HeaderText = "Grupo"
+        dataGrid.Columns(COL_CAL_IDFAS).HeaderText = "Fase"
+        dataGrid.Columns(COL_CAL_IDPOP).HeaderText = "xml Directo"
+        dataGrid.Columns(COL_CAL_IDDTO).HeaderText = "id Directo"
+        dataGrid.Columns(COL_CAL_IDCALOP).HeaderText = "idCal Opta"
+        dataGrid.Columns(COL_CAL_IDCALORI).HeaderText = "idCal original"
+        dataGrid.Columns(COL_CAL_IDCALSDAPI).HeaderText = "idCal SDAPI"
 
-        dataGrid.Columns(0).Width = 30
-        dataGrid.Columns(1).Width = 30
-        dataGrid.Columns(5).Width = 70
-        dataGrid.Columns(6).Width = 40
-        dataGrid.Columns(11).Width = 70
-        dataGrid.Columns(10).Width = 70
+        dataGrid.Columns(COL_CAL_JOR).Width = 30
+        dataGrid.Columns(COL_CAL_GRU).Width = 30
+        dataGrid.Columns(COL_CAL_FEC).Width = 70
+        dataGrid.Columns(COL_CAL_HOR).Width = 40
+        dataGrid.Columns(COL_CAL_EST).Width = 70
+        dataGrid.Columns(COL_CAL_DTO).Width = 70
 
         Select Case CodigoDeporte
-            Case 9, 109, 111, 211
-                dataGrid.Columns(2).Width = 300
+            Case DEP_CIC_MAS, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
+                dataGrid.Columns(COL_CAL_LOC).Width = 300
         End Select
 
         ' These sports hide the referee columns (9 and 13 to 15).
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
-                dataGrid.Columns(9).Visible = False
-                dataGrid.Columns(13).Visible = False
-                dataGrid.Columns(14).Visible = False
-                dataGrid.Columns(15).Visible = False
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
+                dataGrid.Columns(COL_CAL_ARB).Visible = False
+                dataGrid.Columns(COL_CAL_ARB1).Visible = False
+                dataGrid.Columns(COL_CAL_ARB2).Visible = False
+                dataGrid.Columns(COL_CAL_ARB3).Visible = False
             Case Else
         End Select
 
         ' Columns 4 and 3 swap here: the sports that show the button column hide the away column.
         ' For 9, 109 and 211 the button is shown only to user levels 99 and 1000.
         Select Case CodigoDeporte
-            Case 10, 11, 111
-                dataGrid.Columns(4).Visible = True
-                dataGrid.Columns(3).Visible = False
-            Case 9, 109, 211
-                dataGrid.Columns(4).Visible = False
+            Case DEP_MOT, DEP_AUT, DEP_RALLY
+                dataGrid.Columns(COL_CAL_PRU).Visible = True
+                dataGrid.Columns(COL_CAL_VIS).Visible = False
+            Case DEP_CIC_MAS, DEP_CIC_FEM, DEP_DAKAR
+                dataGrid.Columns(COL_CAL_PRU).Visible = False
                 Select Case Nivel_Usuario
                     Case 99, 1000
-                        dataGrid.Columns(4).Visible = True
+                        dataGrid.Columns(COL_CAL_PRU).Visible = True
                 End Select
-                dataGrid.Columns(3).Visible = False
+                dataGrid.Columns(COL_CAL_VIS).Visible = False
             Case Else
-                dataGrid.Columns(4).Visible = False
+                dataGrid.Columns(COL_CAL_PRU).Visible = False
                 ' Otherwise the button column appears only for iProcedencia 1 with iTipoCompe 11.
                 Select Case iProcedencia
-                    Case 1 'Administrador clubes
+                    Case OPC_FORM_MDI 'Administrador clubes
                         Select Case iTipoCompe
-                            Case 11 'Golf
+                            Case TIPO_COPADAVIS
                                 ' Para los golfistas introducir la Puntuacion final si lo han enviado 
                                 '   o lo están dando por finalizado para no sacarlo
                                 ' Para los clubs meter a SI si lo han enviado para que no puedan modificar,
                                 '   pero si se puede borrar una prueba individual, meter a NO
-                                dataGrid.Columns(4).Visible = True
+                                dataGrid.Columns(COL_CAL_PRU).Visible = True
                         End Select
                 End Select
         End Select
 
-        dataGrid.Columns(0).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
-        dataGrid.Columns(1).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
-        dataGrid.Columns(2).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
-        dataGrid.Columns(3).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
+        dataGrid.Columns(COL_CAL_JOR).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
+        dataGrid.Columns(COL_CAL_GRU).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
+        dataGrid.Columns(COL_CAL_LOC).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
+        dataGrid.Columns(COL_CAL_VIS).DefaultCellStyle.BackColor = dataGrid.ColumnHeadersDefaultCellStyle.BackColor
 
         ' Freezing column 3 also freezes the columns to its left, so the first four columns,
         ' shaded like the headers, stay in view while scrolling sideways.
-        dataGrid.Columns(3).Frozen = True
+        dataGrid.Columns(COL_CAL_VIS).Frozen = True
 
     End Sub
 
@@ -901,13 +901,13 @@ Module Modulos_Calendario
         g = 0
 
         Select Case iTipoCompe
-            Case 1, 7, 8
+            Case TIPO_LIGA, TIPO_ETAPAS, TIPO_RANKING
                 cbJor.Enabled = True
                 cbFas.Enabled = False
                 cbGru.Enabled = False
                 cbFec.Enabled = False
                 Select Case CodigoDeporte
-                    Case 9, 109, 211
+                    Case DEP_CIC_MAS, DEP_CIC_FEM, DEP_DAKAR
                         'Voleibol, Baloncesto y Tenis de mesa
                         Inicio = 0
                     Case Else
@@ -915,10 +915,10 @@ Module Modulos_Calendario
                 End Select
                 cbJor.Items.Clear()
                 ' Sports 9, 109 and 211 also list jornada 0.
-                For j = CShort(Inicio) To iJornadasCompe
+                For j = Inicio To iJornadasCompe
                     cbJor.Items.Add(New addLista(Trim(j), j, 0))
                 Next j
-            Case 4
+            Case TIPO_NBA
                 cbJor.Enabled = False
                 cbFas.Enabled = False
                 cbGru.Enabled = False
@@ -944,7 +944,7 @@ Module Modulos_Calendario
                     cbFec.Items.Add(New addListaChar(Mid(scanDate, 1, 2) + "-" + Mid(scanDate, 4, 2) + "-" + Mid(scanDate, 7, 4), (Mid(scanDate, 7, 4) + Mid(scanDate, 4, 2) + Mid(scanDate, 1, 2))))
                     scanDate = (Mid(scanDate, 7, 4) + Mid(scanDate, 4, 2) + Mid(scanDate, 1, 2))
                 End While
-            Case 2, 6, 11 'Cto del mundo, Libertadores, Golf
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                 cbJor.Enabled = True
                 cbFas.Enabled = True
                 cbGru.Enabled = False

@@ -28,16 +28,16 @@ Module Modulos_sql_Calendario
         ' Any iProcedencia other than 1 or 2 leaves sTabla empty, so the query fails in the Try
         ' below and only the message is shown.
         Select Case iProcedencia
-            Case Is = 1  'El calendario está en Calendario
+            Case Is = OPC_FORM_MDI  'El calendario está en Calendario
                 '-----------------------------------------
-                If iTipoCompe = 11 Then 'Competición DAVIS
+                If iTipoCompe = TIPO_COPADAVIS Then 'Competición DAVIS
                     sTabla = "CalendarioDavis"
                     bSQLJornada = True
                 Else
                     sTabla = "Calendario"
                 End If
 
-            Case Is = 2  'El calendario está en CalendarioSD (Multideporte)
+            Case Is = OPC_FORM_CHILD  'El calendario está en CalendarioSD (Multideporte)
                 '---------------------------------------------------------
                 sTabla = "Calendario"
 
@@ -62,7 +62,7 @@ Module Modulos_sql_Calendario
         ' For basketball the venue name comes from ConceptosDeportes (idTipo 11) and not from
         ' Estadios. Both branches alias it as nbEstadio, so the row loop reads a single column
         ' name.
-        If CodigoDeporte = 9 Or CodigoDeporte = 109 Then 'BALONCESTO
+        If CodigoDeporte = DEP_CIC_MAS Or CodigoDeporte = DEP_CIC_FEM Then
             sqltmp = sqltmp & ", IFNULL(nbConcepto,'') as nbEstadio "
         Else 'RESTO DE DEPORTES
             sqltmp = sqltmp & ", IFNULL(nbEstadio,'') as nbEstadio "
@@ -71,7 +71,7 @@ Module Modulos_sql_Calendario
         ' nbEstadio or nbTV.
         sqltmp = sqltmp & ", IFNULL(nbTV,'') as nbTV"
         sqltmp = sqltmp & " FROM " & sTabla & " as CAL"
-        If CodigoDeporte = 9 Or CodigoDeporte = 109 Then 'BALONCESTO
+        If CodigoDeporte = DEP_CIC_MAS Or CodigoDeporte = DEP_CIC_FEM Then
             sqltmp = sqltmp & " LEFT OUTER JOIN ConceptosDeportes EST  ON EST.idDeporte = " & Trim(CodigoDeporte)
             sqltmp = sqltmp & "                                       AND EST.idTipo    = 11"
             sqltmp = sqltmp & "                                       AND EST.idConcepto = CAL.idEstadio"
@@ -79,7 +79,7 @@ Module Modulos_sql_Calendario
             sqltmp = sqltmp & " LEFT OUTER JOIN Estadios     EST ON EST.idEstadio = CAL.idEstadio"
         End If
         sqltmp = sqltmp & " LEFT OUTER JOIN Televisiones TV  ON TV.idTV = CAL.idTV"
-        sqltmp = sqltmp & "                                 AND TV.idClase = " & Trim(1)
+        sqltmp = sqltmp & "                                 AND TV.idClase = " & Trim(TV_CLASE_DIRECTOS)
 
         ' Only combo-box values go in as parameters. The ids here and idCal_Davis are concatenated
         ' as text.
@@ -87,7 +87,7 @@ Module Modulos_sql_Calendario
         ' Types 1, 7 and 8 sort by round, 2, 6 and 11 by phase descending, and 4 by date. Any
         ' other type gets no ORDER BY.
         Select Case iTipoCompe
-            Case Is = 1
+            Case Is = TIPO_LIGA
                 'Liga
                 Select Case iTipo
                     Case Is = 1
@@ -106,10 +106,10 @@ Module Modulos_sql_Calendario
                         'Full Liga
                 End Select
                 sqltmp = sqltmp & " ORDER BY Jornada, Fecha, Hora, nbLoc" 'Principal
-            Case 7, 8
+            Case TIPO_ETAPAS, TIPO_RANKING
                 sqltmp = sqltmp & " ORDER BY Jornada, Fecha, Hora, nbLoc" 'Principal
 
-            Case 2, 6, 11
+            Case TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                 'Full Copa
                 '       Si la procedencia es de CalendarioSD, además de determinar si son fases de grupos, fase final... 
                 '       debemos de comparar que el idCalDavis sea el del ACTIVO,
@@ -139,16 +139,16 @@ Module Modulos_sql_Calendario
 
                 'Si la procedencia es de CalendariosSD (sqlCalendarioSD):
                 Select Case iProcedencia
-                    Case 2  'Multideportes  (Calendarios SD)
+                    Case OPC_FORM_CHILD  'Multideportes  (Calendarios SD)
                         Select Case iTipoCompe
-                            Case 11  'Competición DAVIS
+                            Case TIPO_COPADAVIS  'Competición DAVIS
                                 sqltmp = sqltmp & " AND idCalDavis = " & Trim(idCal_Davis)
                         End Select
                 End Select
 
 
                 sqltmp = sqltmp & " ORDER BY CodFase DESC, Jornada, Orden, Fecha, Hora, nbLoc" 'Principal
-            Case 4
+            Case TIPO_NBA
                 '      Primero leoBdd. Jornadas
                 '      Segundo Si hay varias Jornadas la misma fecha recorriéndolas
                 ' Para sacar los partidos por FECHA y Jornada
@@ -196,117 +196,117 @@ Module Modulos_sql_Calendario
                 iPartidosReales += 1
             End If
             dgvPar.Rows.Add()
-            dgvPar.Item(21, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idCal")) ' Icono Vacío
+            dgvPar.Item(COL_CAL_IDCAL, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idCal")) ' Icono Vacío
 
             ' The id is padded to five digits, so 42 becomes "00042" and text sorting keeps
             ' numeric order.
-            dgvPar.Item(38, dgvPar.Rows.Count - 1).Value = String.Format("{0:00000}", dt.Rows(i).Item("idCal"))
+            dgvPar.Item(COL_CAL_IDCALORI, dgvPar.Rows.Count - 1).Value = String.Format("{0:00000}", dt.Rows(i).Item("idCal"))
 
-            dgvPar.Item(33, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("CodFase"))
+            dgvPar.Item(COL_CAL_IDFAS, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("CodFase"))
 
-            dgvPar.Item(0, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Jornada"))
+            dgvPar.Item(COL_CAL_JOR, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Jornada"))
 
             ' A null Grupo leaves column 1 empty. A blank Grupo builds a label from phase and
             ' Orden, for example CodFase 3 with Orden 2 gives "C2", and the final (CodFase 0) gets
             ' "".
             If IsDBNull(dt.Rows(i).Item("Grupo")) = False Then
                 If Trim(dt.Rows(i).Item("Grupo")) <> "" Then
-                    dgvPar.Item(32, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
-                    dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
+                    dgvPar.Item(COL_CAL_IDGRU, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
+                    dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Grupo"))
 
                 Else
                     Select Case dt.Rows(i).Item("CodFase")
                         Case Is = 1  'Grupos Campeonato cualquiera ;-)
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = "F" & Trim(dt.Rows(i).Item("Orden"))
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = "F" & Trim(dt.Rows(i).Item("Orden"))
                         Case Is = 2  'Semifinal
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = "S" & Trim(dt.Rows(i).Item("Orden"))
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = "S" & Trim(dt.Rows(i).Item("Orden"))
                         Case Is = 3  'Cuartos de final
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = "C" & Trim(dt.Rows(i).Item("Orden"))
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = "C" & Trim(dt.Rows(i).Item("Orden"))
                         Case Is = 4  'Octavos de final
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = "O" & Trim(dt.Rows(i).Item("Orden"))
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = "O" & Trim(dt.Rows(i).Item("Orden"))
                         Case Is = 0  'Final
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = ""
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = ""
                         Case Else
-                            dgvPar.Item(1, dgvPar.Rows.Count - 1).Value = "P" & Trim(dt.Rows(i).Item("Orden"))
+                            dgvPar.Item(COL_CAL_GRU, dgvPar.Rows.Count - 1).Value = "P" & Trim(dt.Rows(i).Item("Orden"))
                     End Select
                 End If
             End If
 
-            dgvPar.Item(2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
-            dgvPar.Item(3, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
+            dgvPar.Item(COL_CAL_LOC, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
+            dgvPar.Item(COL_CAL_VIS, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
 
             ' Columns 43 and 44 keep the single names, because columns 2 and 3 may get " #
             ' partner" added just below.
-            dgvPar.Item(43, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
-            dgvPar.Item(44, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
+            dgvPar.Item(COL_CAL_LOC1, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc"))
+            dgvPar.Item(COL_CAL_VIS1, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis"))
 
             ' With a partner, the name shows as "A # B". The same separator is used for countries
             ' and in the doubles removal step.
-            If dt.Rows(i).Item("idLoc2") > 0 Then dgvPar.Item(2, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("nbLoc2"))
-            If dt.Rows(i).Item("idVis2") > 0 Then dgvPar.Item(3, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("nbVis2"))
+            If dt.Rows(i).Item("idLoc2") > 0 Then dgvPar.Item(COL_CAL_LOC, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("nbLoc2"))
+            If dt.Rows(i).Item("idVis2") > 0 Then dgvPar.Item(COL_CAL_VIS, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("nbVis2"))
 
-            dgvPar.Item(22, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idLoc"))
-            dgvPar.Item(23, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idVis"))
+            dgvPar.Item(COL_CAL_IDLOC, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idLoc"))
+            dgvPar.Item(COL_CAL_IDVIS, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idVis"))
 
-            If Trim(dt.Rows(i).Item("Fecha")) <> "" Then dgvPar.Item(5, dgvPar.Rows.Count - 1).Value = Formatear_Fechas(dt.Rows(i).Item("Fecha"), "AMD", "D-M-A")
-            If Trim(dt.Rows(i).Item("Hora")) <> "" Then dgvPar.Item(6, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Hora"))
-            dgvPar.Item(26, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idTV"))
+            If Trim(dt.Rows(i).Item("Fecha")) <> "" Then dgvPar.Item(COL_CAL_FEC, dgvPar.Rows.Count - 1).Value = Formatear_Fechas(dt.Rows(i).Item("Fecha"), "AMD", "D-M-A")
+            If Trim(dt.Rows(i).Item("Hora")) <> "" Then dgvPar.Item(COL_CAL_HOR, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Hora"))
+            dgvPar.Item(COL_CAL_IDTV, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idTV"))
             ' idTV 0 means no TV, and the column is blanked whatever the join returned.
             If dt.Rows(i).Item("idTV") = 0 Then
-                dgvPar.Item(7, dgvPar.Rows.Count - 1).Value = ""
+                dgvPar.Item(COL_CAL_TV, dgvPar.Rows.Count - 1).Value = ""
             Else
-                dgvPar.Item(7, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbTV"))
+                dgvPar.Item(COL_CAL_TV, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbTV"))
             End If
-            dgvPar.Item(8, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbEstadio"))
-            dgvPar.Item(27, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idEstadio"))
+            dgvPar.Item(COL_CAL_CAM, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbEstadio"))
+            dgvPar.Item(COL_CAL_IDCAM, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idEstadio"))
 
             '--------------------------  ARBITROS     ----------------------------------------------
             Get_Arbitros_Partido(dt.Rows(i).Item("idCal"))
-            dgvPar.Item(9, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(0).nbArbitro
-            dgvPar.Item(13, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(1).nbArbitro
-            dgvPar.Item(14, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(2).nbArbitro
-            dgvPar.Item(15, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(3).nbArbitro
+            dgvPar.Item(COL_CAL_ARB, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(0).nbArbitro
+            dgvPar.Item(COL_CAL_ARB1, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(1).nbArbitro
+            dgvPar.Item(COL_CAL_ARB2, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(2).nbArbitro
+            dgvPar.Item(COL_CAL_ARB3, dgvPar.Rows.Count - 1).Value = Datos_Arbitros(3).nbArbitro
 
-            dgvPar.Item(28, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(0).idArbitro)   'CalendarioArbitros.orden = 1
-            dgvPar.Item(29, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(1).idArbitro)   'CalendarioArbitros.orden = 2
-            dgvPar.Item(30, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(2).idArbitro)   'CalendarioArbitros.orden = 3
-            dgvPar.Item(31, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(3).idArbitro)   'CalendarioArbitros.orden = 4
+            dgvPar.Item(COL_CAL_IDARB, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(0).idArbitro)   'CalendarioArbitros.orden = 1
+            dgvPar.Item(COL_CAL_IDARB1, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(1).idArbitro)   'CalendarioArbitros.orden = 2
+            dgvPar.Item(COL_CAL_IDARB2, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(2).idArbitro)   'CalendarioArbitros.orden = 3
+            dgvPar.Item(COL_CAL_IDARB3, dgvPar.Rows.Count - 1).Value = Trim(Datos_Arbitros(3).idArbitro)   'CalendarioArbitros.orden = 4
             '-------------------------------------------------------------------------------------------
 
             Select Case dt.Rows(i).Item("GSDirecto")
                 Case Is = 0             'NO retransmito
-                    dgvPar.Item(10, dgvPar.Rows.Count - 1).Value = "NO"
+                    dgvPar.Item(COL_CAL_DTO, dgvPar.Rows.Count - 1).Value = "NO"
                 Case Is = 1             'SI retransmito GARBETO
-                    dgvPar.Item(10, dgvPar.Rows.Count - 1).Value = "SI GARBETO"
+                    dgvPar.Item(COL_CAL_DTO, dgvPar.Rows.Count - 1).Value = "SI GARBETO"
                 Case Is = 2             'SI pero otros
-                    dgvPar.Item(10, dgvPar.Rows.Count - 1).Value = "si opta"
+                    dgvPar.Item(COL_CAL_DTO, dgvPar.Rows.Count - 1).Value = "si opta"
                 Case Is = 3             'SI retransmito GARBETO + Narración
-                    dgvPar.Item(10, dgvPar.Rows.Count - 1).Value = "SI GARBETO + Narración"
+                    dgvPar.Item(COL_CAL_DTO, dgvPar.Rows.Count - 1).Value = "SI GARBETO + Narración"
             End Select
-            dgvPar.Item(35, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("GSDirecto"))
+            dgvPar.Item(COL_CAL_IDDTO, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("GSDirecto"))
 
             ' idEstado is used directly as an index into Array_Estados, so every state stored in
             ' the table must have an entry there.
-            dgvPar.Item(11, dgvPar.Rows.Count - 1).Value = Array_Estados(dt.Rows(i).Item("idEstado"))
-            dgvPar.Item(51, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idEstado"))
-            dgvPar.Item(12, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("ResLoc")) & "-" & Trim(dt.Rows(i).Item("ResVis"))
+            dgvPar.Item(COL_CAL_EST, dgvPar.Rows.Count - 1).Value = Array_Estados(dt.Rows(i).Item("idEstado"))
+            dgvPar.Item(COL_CAL_IDEST, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idEstado"))
+            dgvPar.Item(COL_CAL_GOLES, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("ResLoc")) & "-" & Trim(dt.Rows(i).Item("ResVis"))
 
-            dgvPar.Item(16, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc"))
-            dgvPar.Item(47, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc"))
-            dgvPar.Item(17, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis"))
-            dgvPar.Item(48, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis"))
+            dgvPar.Item(COL_CAL_PAISL, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc"))
+            dgvPar.Item(COL_CAL_PAISL1, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc"))
+            dgvPar.Item(COL_CAL_PAISV, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis"))
+            dgvPar.Item(COL_CAL_PAISV1, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis"))
 
-            If Trim(dt.Rows(i).Item("PaisLoc2")) <> "" Then dgvPar.Item(16, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("PaisLoc2"))
-            If Trim(dt.Rows(i).Item("PaisVis2")) <> "" Then dgvPar.Item(17, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("PaisVis2"))
+            If Trim(dt.Rows(i).Item("PaisLoc2")) <> "" Then dgvPar.Item(COL_CAL_PAISL, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("PaisLoc2"))
+            If Trim(dt.Rows(i).Item("PaisVis2")) <> "" Then dgvPar.Item(COL_CAL_PAISV, dgvPar.Rows.Count - 1).Value += " # " & Trim(dt.Rows(i).Item("PaisVis2"))
 
-            dgvPar.Item(19, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Enviado"))
-            dgvPar.Item(20, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Orden"))
-            dgvPar.Item(18, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PuestoFinal"))
+            dgvPar.Item(COL_CAL_ENV, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Enviado"))
+            dgvPar.Item(COL_CAL_ORD, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("Orden"))
+            dgvPar.Item(COL_CAL_PTO, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PuestoFinal"))
 
 
             '=============== idCalendario Garbeto Sport Visión Concatenado ===========================================
             If dt.Rows(i).Item("GSDirecto") > 0 Then
-                dgvPar.Item(34, dgvPar.Rows.Count - 1).Value = GetCodigoPartido(
+                dgvPar.Item(COL_CAL_IDPOP, dgvPar.Rows.Count - 1).Value = GetCodigoPartido(
                             iCompe_ACTIVA,
                             CodigoDeporte,
                             Trim(dt.Rows(i).Item("CodFase")),
@@ -316,16 +316,16 @@ Module Modulos_sql_Calendario
                             Trim(dt.Rows(i).Item("IdCal")))   'Ver Módulo
 
             End If
-            dgvPar.Item(36, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("IdCalOpta"))
-            dgvPar.Item(52, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("IdCalSDAPI"))
+            dgvPar.Item(COL_CAL_IDCALOP, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("IdCalOpta"))
+            dgvPar.Item(COL_CAL_IDCALSDAPI, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("IdCalSDAPI"))
 
-            dgvPar.Item(37, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("NombrePartido"))
+            dgvPar.Item(COL_CAL_NOMPAR, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("NombrePartido"))
 
             ' bSQLJornada is True only for Davis under iProcedencia 1 (CalendarioDavis).
             If bSQLJornada = True Then
-                dgvPar.Item(4, dgvPar.Rows.Count - 1).Value = "Partidos"
+                dgvPar.Item(COL_CAL_PRU, dgvPar.Rows.Count - 1).Value = "Partidos"
             Else
-                dgvPar.Item(4, dgvPar.Rows.Count - 1).Value = "Pruebas"
+                dgvPar.Item(COL_CAL_PRU, dgvPar.Rows.Count - 1).Value = "Pruebas"
             End If
 
 
@@ -333,26 +333,26 @@ Module Modulos_sql_Calendario
             Select Case CodigoDeporte
                 ' Doubles sports keep the partner ids in columns 24 and 25, with "" when null. The
                 ' removal loops below compare against these columns.
-                Case Is = 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272 'Dobles
+                Case Is = DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX 'Dobles
                     If Not IsDBNull(dt.Rows(i).Item("idLoc2")) Then
-                        dgvPar.Item(24, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idLoc2"))
+                        dgvPar.Item(COL_CAL_IDLOC2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idLoc2"))
                     Else
-                        dgvPar.Item(24, dgvPar.Rows.Count - 1).Value = ""
+                        dgvPar.Item(COL_CAL_IDLOC2, dgvPar.Rows.Count - 1).Value = ""
                     End If
                     If Not IsDBNull(dt.Rows(i).Item("idVis2")) Then
-                        dgvPar.Item(25, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idVis2"))
+                        dgvPar.Item(COL_CAL_IDVIS2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("idVis2"))
                     Else
-                        dgvPar.Item(25, dgvPar.Rows.Count - 1).Value = ""
+                        dgvPar.Item(COL_CAL_IDVIS2, dgvPar.Rows.Count - 1).Value = ""
                     End If
 
-                    dgvPar.Item(45, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc2"))
-                    dgvPar.Item(46, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis2"))
+                    dgvPar.Item(COL_CAL_LOC2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbLoc2"))
+                    dgvPar.Item(COL_CAL_VIS2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("nbVis2"))
 
                     If IsDBNull(dt.Rows(i).Item("PaisLoc2")) = False Then
-                        dgvPar.Item(49, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc2"))
+                        dgvPar.Item(COL_CAL_PAISL2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisLoc2"))
                     End If
                     If IsDBNull(dt.Rows(i).Item("PaisVis2")) = False Then
-                        dgvPar.Item(50, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis2"))
+                        dgvPar.Item(COL_CAL_PAISV2, dgvPar.Rows.Count - 1).Value = Trim(dt.Rows(i).Item("PaisVis2"))
                     End If
 
             End Select
@@ -361,11 +361,11 @@ Module Modulos_sql_Calendario
             ' their teams are never removed from dgvEqu. The rows are still counted in
             ' iTotalPartidos.
             Select Case iProcedencia
-                Case Is = 1 'STATSports
+                Case Is = OPC_FORM_MDI 'STATSports
                     Select CodigoDeporte
-                        Case Is = 19, 45, 119, 145, 219, 245  'Dobles 
+                        Case Is = DEP_BAD_MAS, DEP_TENISMESA_MAS, DEP_BAD_FEM, DEP_TENISMESA_FEM, DEP_BAD_MIX, DEP_TENISMESA_MIX  'Dobles 
                             Continue For
-                        Case Is = 9, 10, 11, 111, 211
+                        Case Is = DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_RALLY, DEP_DAKAR
                             '------------------------- Pruebas Internas en Calendario --------------------------
                             sqltmp = "SELECT * FROM CalendarioPruebas"
                             sqltmp = sqltmp & " WHERE idCompe = " & Trim(iCompe_ACTIVA)
@@ -393,7 +393,7 @@ Module Modulos_sql_Calendario
                                 sAux &= Trim(dt3.Rows(k).Item("idPrueba"))
                             Next
                             dt3 = Nothing
-                            dgvPar.Item(39, dgvPar.Rows.Count - 1).Value = sAux
+                            dgvPar.Item(COL_CAL_IDCALPRU, dgvPar.Rows.Count - 1).Value = sAux
                             Continue For
                         Case Else
                     End Select
@@ -401,20 +401,20 @@ Module Modulos_sql_Calendario
 
             '========================== ELIMINO los equipos Participantes  =========================
             Select Case iProcedencia
-                Case Is = 1  'STATSports
+                Case Is = OPC_FORM_MDI  'STATSports
                     Dim iLoc As Short
                     Dim iVis As Short
                     ' The loop bound is fixed when the For starts, so after RemoveAt the loop must
                     ' stop at once; going on would skip the shifted row or index past the end.
                     ' Only the first row with the same id is removed.
                     For iLoc = 0 To dgvEqu.RowCount - 1
-                        If dgvEqu.Item(2, iLoc).Value = dgvPar.Item(22, dgvPar.Rows.Count - 1).Value Then
+                        If dgvEqu.Item(COL_EQU_COD, iLoc).Value = dgvPar.Item(COL_CAL_IDLOC, dgvPar.Rows.Count - 1).Value Then
                             dgvEqu.Rows.RemoveAt(iLoc)
                             Exit For
                         End If
                     Next
                     For iVis = 0 To dgvEqu.RowCount - 1
-                        If dgvEqu.Item(2, iVis).Value = dgvPar.Item(23, dgvPar.Rows.Count - 1).Value Then
+                        If dgvEqu.Item(COL_EQU_COD, iVis).Value = dgvPar.Item(COL_CAL_IDVIS, dgvPar.Rows.Count - 1).Value Then
                             dgvEqu.Rows.RemoveAt(iVis)
                             Exit For
                         End If
@@ -422,16 +422,16 @@ Module Modulos_sql_Calendario
                     For iLoc = 0 To dgvEqu.RowCount - 1
                         ' Columns 24 and 25 are only filled for doubles sport codes. Otherwise
                         ' they stay Nothing and the partner step is skipped.
-                        If dgvPar.Item(24, dgvPar.Rows.Count - 1).Value <> Nothing Then
-                            If dgvEqu.Item(2, iLoc).Value = dgvPar.Item(24, dgvPar.Rows.Count - 1).Value Then
+                        If dgvPar.Item(COL_CAL_IDLOC2, dgvPar.Rows.Count - 1).Value <> Nothing Then
+                            If dgvEqu.Item(COL_EQU_COD, iLoc).Value = dgvPar.Item(COL_CAL_IDLOC2, dgvPar.Rows.Count - 1).Value Then
                                 dgvEqu.Rows.RemoveAt(iLoc)
                                 Exit For
                             End If
                         End If
                     Next
                     For iVis = 0 To dgvEqu.RowCount - 1
-                        If dgvPar.Item(25, dgvPar.Rows.Count - 1).Value <> Nothing Then
-                            If dgvEqu.Item(2, iVis).Value = dgvPar.Item(25, dgvPar.Rows.Count - 1).Value Then
+                        If dgvPar.Item(COL_CAL_IDVIS2, dgvPar.Rows.Count - 1).Value <> Nothing Then
+                            If dgvEqu.Item(COL_EQU_COD, iVis).Value = dgvPar.Item(COL_CAL_IDVIS2, dgvPar.Rows.Count - 1).Value Then
                                 dgvEqu.Rows.RemoveAt(iVis)
                                 Exit For
                             End If
@@ -440,20 +440,20 @@ Module Modulos_sql_Calendario
 
                     'ELIMINORáPIDO
                     Select Case CodigoDeporte
-                        Case Is = 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272  'Dobles
+                        Case Is = DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX  'Dobles
                             Dim j As Short
                             Dim jj As Short
                             For j = 0 To dgvEqu.RowCount - 1
                                 ' For doubles, dgvEqu column 2 holds the pair as "id # id2", for
                                 ' example "15 # 27", so the pair is built the same way from
                                 ' columns 22/24 and 23/25.
-                                If dgvEqu.Item(2, j).Value.ToString = dgvPar.Item(22, dgvPar.Rows.Count - 1).Value + " # " + dgvPar.Item(24, dgvPar.Rows.Count - 1).Value Then
+                                If dgvEqu.Item(COL_EQU_COD, j).Value.ToString = dgvPar.Item(COL_CAL_IDLOC, dgvPar.Rows.Count - 1).Value + " # " + dgvPar.Item(COL_CAL_IDLOC2, dgvPar.Rows.Count - 1).Value Then
                                     dgvEqu.Rows.RemoveAt(j)
                                     Exit For
                                 End If
                             Next
                             For jj = 0 To dgvEqu.RowCount - 1
-                                If dgvEqu.Item(2, jj).Value.ToString = dgvPar.Item(23, dgvPar.Rows.Count - 1).Value + " # " + dgvPar.Item(25, dgvPar.Rows.Count - 1).Value Then
+                                If dgvEqu.Item(COL_EQU_COD, jj).Value.ToString = dgvPar.Item(COL_CAL_IDVIS, dgvPar.Rows.Count - 1).Value + " # " + dgvPar.Item(COL_CAL_IDVIS2, dgvPar.Rows.Count - 1).Value Then
                                     dgvEqu.Rows.RemoveAt(jj)
                                     Exit For
                                 End If
