@@ -6,8 +6,6 @@ Module Modulos_Correo
         'Envío de un aviso...
         '********************************************************'
         Dim mail As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage()
-        Dim strSubject As String = sAsunto
-        Dim strMessage As String = sCuerpo
         Dim hClientSmtp As System.Net.Mail.SmtpClient
 
         ' The settings are re-read on every send. A tag missing from the file leaves the earlier
@@ -17,7 +15,7 @@ Module Modulos_Correo
         ' unlisted user leaves To empty, Send then throws and the Catch below discards it, so
         ' nothing is sent. bCopia only has effect in mode 2.
         Select Case iModoTrabajo
-            Case 1
+            Case MODO_TRABAJO_EN_LOCAL
                 Select Case UCase(Usuario_Win)
                     Case "USUARIO_UNO_Ñ", "USUARIO_UNO"
                         mail.To.Add("usuario.uno@empresa.example")
@@ -26,7 +24,7 @@ Module Modulos_Correo
 
                 End Select
 
-            Case 2
+            Case MODO_TRABAJO_EN_SERVIDOR
                 mail.To.Add("usuario.uno@empresa.example")
                 mail.To.Add("usuario.dos@empresa.example")
                 If bCopia Then mail.CC.Add("agencia@empresa.example")
@@ -34,8 +32,8 @@ Module Modulos_Correo
 
         mail.IsBodyHtml = True
         mail.From = New System.Net.Mail.MailAddress("agencia<" & param_Correo.sCuenta & ">")
-        mail.Subject = strSubject
-        mail.Body = strMessage
+        mail.Subject = sAsunto
+        mail.Body = sCuerpo
         mail.Priority = System.Net.Mail.MailPriority.Normal
 
         ' Caso que mi smtp necesite autenticación
@@ -68,7 +66,7 @@ Module Modulos_Correo
 
 
         Catch Excepcio As Exception
-            MsgBox("ERROR AL CARGAR EL FICHERO DE CONFIGURACIÓN" & vbCr & vbCr & "C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml", 0 + 16, "")
+            MsgBox("ERROR AL CARGAR EL FICHERO DE CONFIGURACIÓN" & vbCr & vbCr & "C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "")
             Exit Function
         End Try
 

@@ -128,7 +128,7 @@ Friend Module Modulos_TV
             If vTelevisiones(i) <> "" Then
 
                 sqltmp = "SELECT * FROM Televisiones"
-                sqltmp = sqltmp & " WHERE idClase = " & Trim(1)
+                sqltmp = sqltmp & " WHERE idClase = " & Trim(TV_CLASE_DIRECTOS)
                 sqltmp = sqltmp & "   AND idTV = ?"
 
                 tbTelevisiones = New DataTable
@@ -216,7 +216,6 @@ Friend Module Modulos_TV
     Sub Grabar_Programacion_TV(wrow As DataRow, iIdCal As Integer, sTipo As String, bAbrirBD As Boolean)
 
         Dim i As Int16
-        Dim y As Integer
         Dim tbTV As DataTable
         Dim tbProm As DataTable
         Dim vIdTVs() As String
@@ -233,7 +232,7 @@ Friend Module Modulos_TV
             sqltmp = sqltmp & "   AND idCategoria = " & Trim(1)
             sqltmp = sqltmp & "   AND idCompe   = " & Trim(iCompe_ACTIVA)
             sqltmp = sqltmp & "   AND idCal     = ?"
-            sqltmp = sqltmp & "   AND idTipoProgramacion = " & Trim(1)
+            sqltmp = sqltmp & "   AND idTipoProgramacion = " & Trim(TV_RETRA_DIRECTO)
 
             Try
                 Dim Comando As New Odbc.OdbcCommand(sqltmp, odbcMysql)
@@ -249,7 +248,7 @@ Friend Module Modulos_TV
         If sTipo = "A" Then
 
             sqltmp = "SELECT * FROM Televisiones"
-            sqltmp = sqltmp & " WHERE idClase = " & Trim(1)
+            sqltmp = sqltmp & " WHERE idClase = " & Trim(TV_CLASE_DIRECTOS)
             sqltmp = sqltmp & "   AND idTV        = ?"
 
             tbTV = New DataTable
@@ -283,7 +282,7 @@ Friend Module Modulos_TV
                 If Trim(vIdTVs(i)) <> "" Then
 
                     sqltmp = "SELECT * FROM Televisiones"
-                    sqltmp = sqltmp & " WHERE idClase = " & Trim(1)
+                    sqltmp = sqltmp & " WHERE idClase = " & Trim(TV_CLASE_DIRECTOS)
                     sqltmp = sqltmp & "   AND idTV    = ?"
 
                     tbTV = New DataTable
@@ -342,7 +341,7 @@ Friend Module Modulos_TV
                             lParametros.Add(Trim(wrow.Item("Fecha")))
                             sqltmp = sqltmp & ",Hora=?"
                             lParametros.Add(Trim(wrow.Item("Hora")))
-                            sqltmp = sqltmp & ",idTipoProgramacion=" & 1
+                            sqltmp = sqltmp & ",idTipoProgramacion=" & TV_RETRA_DIRECTO
 
                             ' nbProgramacion is "home - away" when there is a visitor, for example
                             ' "nbLoc - nbVis"; with idVis 0 or below it is the home name alone.
@@ -358,11 +357,11 @@ Friend Module Modulos_TV
                             ' row keeps its old Jornada and CodFase, while a new row (see the
                             ' INSERT) gets Jornada and CodFase 0.
                             Select Case iTipoCompe
-                                Case Is = 1, 7, 8
+                                Case Is = TIPO_LIGA, TIPO_ETAPAS, TIPO_RANKING
                                     sqltmp = sqltmp & ",Jornada=?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
                                     sqltmp = sqltmp & ",CodFase=0"
-                                Case Is = 2, 6, 11
+                                Case Is = TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                                     ' In this branch the SQL says CodFase before Jornada, so the
                                     ' parameters are added in that order too; the INSERT below
                                     ' lists Jornada first and adds them the other way round.
@@ -370,7 +369,7 @@ Friend Module Modulos_TV
                                     lParametros.Add(Trim(wrow.Item("CodFase")))
                                     sqltmp = sqltmp & ",Jornada=?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
-                                Case Is = 4
+                                Case Is = TIPO_NBA
                                     sqltmp = sqltmp & ",Jornada=?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
                                     sqltmp = sqltmp & ",CodFase=0"
@@ -418,7 +417,7 @@ Friend Module Modulos_TV
                             lParametros.Add(Trim(wrow.Item("Fecha")))
                             sqltmp = sqltmp & ",?"
                             lParametros.Add(Trim(wrow.Item("Hora")))
-                            sqltmp = sqltmp & "," & 1
+                            sqltmp = sqltmp & "," & TV_RETRA_DIRECTO
                             If wrow.Item("idVis") > 0 Then
                                 sqltmp = sqltmp & ",?"
                                 lParametros.Add(Trim(wrow.Item("nbLoc")) & " - " & Trim(wrow.Item("nbVis")))
@@ -428,16 +427,16 @@ Friend Module Modulos_TV
                             End If
 
                             Select Case iTipoCompe
-                                Case Is = 1, 7, 8
+                                Case Is = TIPO_LIGA, TIPO_ETAPAS, TIPO_RANKING
                                     sqltmp = sqltmp & ",?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
                                     sqltmp = sqltmp & "," & 0
-                                Case Is = 2, 6, 11
+                                Case Is = TIPO_ELIMINATORIAS, TIPO_PLAYOFF, TIPO_COPADAVIS
                                     sqltmp = sqltmp & ",?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
                                     sqltmp = sqltmp & ",?"
                                     lParametros.Add(Trim(wrow.Item("CodFase")))
-                                Case Is = 4
+                                Case Is = TIPO_NBA
                                     sqltmp = sqltmp & ",?"
                                     lParametros.Add(Trim(wrow.Item("Jornada")))
                                     sqltmp = sqltmp & "," & 0
@@ -493,7 +492,7 @@ Friend Module Modulos_TV
         sqltmp = sqltmp & " WHERE idDeporte          = " & Trim(idDeporte)
         sqltmp = sqltmp & "   AND idCompe            = " & Trim(idCompe)
         sqltmp = sqltmp & "   AND idCal              = " & Trim(iIdCal)
-        sqltmp = sqltmp & "   AND idTipoProgramacion = " & Trim(1)
+        sqltmp = sqltmp & "   AND idTipoProgramacion = " & Trim(TV_RETRA_DIRECTO)
 
         Try
             Dim Comando As New Odbc.OdbcCommand(sqltmp, odbcMysql)

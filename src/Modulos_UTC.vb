@@ -69,7 +69,7 @@ Module Modulos_UTC
                 ' Events in CalendarioPruebas are only updated for these sport codes. For any
                 ' other code the loop moves on to the next match day.
                 Select Case CodigoDeporte
-                    Case 9, 10, 11, 109, 111, 211
+                    Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
                     Case Else
                         Continue For
                 End Select
@@ -253,23 +253,22 @@ Module Modulos_UTC
 
         Dim sSql As String
         Dim rowMatch As DataTable
-        Dim DesVerano As Boolean
-        Dim sFechaPartido As String
+        Dim bVeranoCruzaAño As Boolean
         Dim iMesVerano As Integer
         Dim iDomingoVerano As Integer
         Dim iMesInvierno As Integer
         Dim iDomingoInvierno As Integer
         Dim iYear As Integer
-        Dim dFechaInicioVerano As Date
-        Dim dFechaFinVeran As Date
-        Dim iInicioVerano As Integer
-        Dim iFinVerano As Integer
-        Dim dF1 As Date
+        Dim dFechaUnoEnero As Date
+        Dim dFechaCambioVerano As Date
+        Dim iDiaAñoPartido As Integer
+        Dim iDiaAñoCambioVerano As Integer
+        Dim dFechaCambioInvierno As Date
         Dim iDia As Integer
         Dim iMes As Integer
         Dim iAño As Integer
         Dim dFechaPartido As Date
-        Dim dfinverano As Integer
+        Dim iDiaAñoCambioInvierno As Integer
 
         ' Returns empty for an empty date, an unknown zone or a failed query.
         GetDesplazamientoUTCDeZH = ""
@@ -277,9 +276,7 @@ Module Modulos_UTC
             GetDesplazamientoUTCDeZH = ""
             Exit Function
         End If
-        DesVerano = False
-
-        sFechaPartido = Mid(FechaPartido, 7, 2) & "/" & Mid(FechaPartido, 5, 2) & "/" & Mid(FechaPartido, 1, 4)
+        bVeranoCruzaAño = False
 
         iDia = Mid(FechaPartido, 7, 2)
         iMes = Mid(FechaPartido, 5, 2)
@@ -309,42 +306,40 @@ Module Modulos_UTC
 
         ' When summer starts in a later month than winter does, the summer period wraps across the
         ' year end. That is why the check below uses Or instead of And.
-        If rowMatch.Rows(0).Item("MesVerano") > rowMatch.Rows(0).Item("MesInvierno") Then DesVerano = True
+        If rowMatch.Rows(0).Item("MesVerano") > rowMatch.Rows(0).Item("MesInvierno") Then bVeranoCruzaAño = True
 
         iMesVerano = rowMatch.Rows(0).Item("MesVerano")
         iDomingoVerano = rowMatch.Rows(0).Item("DomingoVerano")
 
         ' Que día es el primer domingo de cambio de hora de verano ?
         iYear = Mid(FechaPartido, 1, 4)
-        dFechaFinVeran = GetFechaDomingo(iYear, iMesVerano, iDomingoVerano)
+        dFechaCambioVerano = GetFechaDomingo(iYear, iMesVerano, iDomingoVerano)
 
         iMesInvierno = rowMatch.Rows(0).Item("MesInvierno")
         iDomingoInvierno = rowMatch.Rows(0).Item("DomingoInvierno")
 
         ' Que día es el primer domingo de cambio de hora de invierno ?
-        dF1 = GetFechaDomingo(iYear, iMesInvierno, iDomingoInvierno)
+        dFechaCambioInvierno = GetFechaDomingo(iYear, iMesInvierno, iDomingoInvierno)
 
-        dFechaInicioVerano = New Date(CInt(String.Format("{0:0000}", iYear)), CInt("01"), CInt("01"))
-        ' These three values are days of the year counted from 1 January = 1. iInicioVerano is the
-        ' match day, iFinVerano is the summer change Sunday and dfinverano is the winter change
+        dFechaUnoEnero = New Date(iYear, 1, 1)
+        ' These three values are days of the year counted from 1 January = 1. iDiaAñoPartido is the
+        ' match day, iDiaAñoCambioVerano is the summer change Sunday and iDiaAñoCambioInvierno is the winter change
         ' Sunday. Only days are compared, so a match on the summer change Sunday counts as summer
         ' at any hour, and one on the winter change Sunday counts as winter.
-        iInicioVerano = DateDiff("d", dFechaInicioVerano, dFechaPartido) + 1
+        iDiaAñoPartido = DateDiff("d", dFechaUnoEnero, dFechaPartido) + 1
 
-        dFechaInicioVerano = New Date(CInt(String.Format("{0:0000}", iYear)), CInt("01"), CInt("01"))
-        iFinVerano = DateDiff("d", dFechaInicioVerano, dFechaFinVeran) + 1
+        iDiaAñoCambioVerano = DateDiff("d", dFechaUnoEnero, dFechaCambioVerano) + 1
 
-        dFechaInicioVerano = New Date(CInt(String.Format("{0:0000}", iYear)), CInt("01"), CInt("01"))
-        dfinverano = DateDiff("d", dFechaInicioVerano, dF1) + 1
+        iDiaAñoCambioInvierno = DateDiff("d", dFechaUnoEnero, dFechaCambioInvierno) + 1
 
-        If Not DesVerano Then
-            If iInicioVerano >= iFinVerano And iInicioVerano < dfinverano Then
+        If Not bVeranoCruzaAño Then
+            If iDiaAñoPartido >= iDiaAñoCambioVerano And iDiaAñoPartido < iDiaAñoCambioInvierno Then
                 GetDesplazamientoUTCDeZH = Trim(rowMatch.Rows(0).Item("UTCVerano"))
             Else
                 GetDesplazamientoUTCDeZH = Trim(rowMatch.Rows(0).Item("UTCInvierno"))
             End If
         Else
-            If iInicioVerano >= iFinVerano Or iInicioVerano < dfinverano Then
+            If iDiaAñoPartido >= iDiaAñoCambioVerano Or iDiaAñoPartido < iDiaAñoCambioInvierno Then
                 GetDesplazamientoUTCDeZH = Trim(rowMatch.Rows(0).Item("UTCVerano"))
             Else
                 GetDesplazamientoUTCDeZH = Trim(rowMatch.Rows(0).Item("UTCInvierno"))
@@ -399,7 +394,7 @@ Module Modulos_UTC
         GetFechaDomingo = f1
 
     End Function
-    Public Function CacularFechaHoraConDesplazamiento(sdate As String, sTime As String, sDes As String) As String
+    Public Function CalcularFechaHoraConDesplazamiento(sdate As String, sTime As String, sDes As String) As String
 
 
         Dim idx As Integer
@@ -473,7 +468,7 @@ Module Modulos_UTC
             sHoraLocal = String.Format("{0:0000}", CInt(sValues(2))) & "-" & String.Format("{0:00}", CInt(sValues(1))) & "-" & String.Format("{0:00}", CInt(sValues(0))) & "T" & String.Format("{0:00}", iHoraLocal) & ":" & String.Format("{0:00}", iMinuto) & ":" & "00"
         End If
 
-        CacularFechaHoraConDesplazamiento = sHoraLocal
+        CalcularFechaHoraConDesplazamiento = sHoraLocal
 
     End Function
 End Module

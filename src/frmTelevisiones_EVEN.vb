@@ -19,14 +19,14 @@ Public Class frmTelevisiones_EVEN
         cbRetra.Items.Clear()
         ' The indices 1-3 are the idTipoProgramacion values stored in the table.
         ' Chequear_Campos_Entrada and the grid lookups depend on them.
-        cbRetra.Items.Add(New addLista("Directo", 1, 0))
-        cbRetra.Items.Add(New addLista("Diferido", 2, 0))
-        cbRetra.Items.Add(New addLista("Redifusión", 3, 0))
+        cbRetra.Items.Add(New addLista("Directo", TV_RETRA_DIRECTO, 0))
+        cbRetra.Items.Add(New addLista("Diferido", TV_RETRA_DIFERIDO, 0))
+        cbRetra.Items.Add(New addLista("Redifusión", TV_RETRA_REDIFUSION, 0))
 
         Me.Text = "Programación TV telmefen. Evento:  " & UCase(frmCal_CALEND.txtLoc.Text)
         If Trim(frmCal_CALEND.txtVis.Text) <> "" Then Me.Text = Me.Text & "   -   " & UCase(frmCal_CALEND.txtVis.Text)
 
-        Sacar_Televisiones_Combo(cbTV, 1, 1, 0)
+        Sacar_Televisiones_Combo(cbTV, TV_TIPO_SIMPLE, TV_CLASE_DIRECTOS, 0)
 
         '-----------------
         'SACAR PROGRAMACIÓN DEL EVENTO
@@ -44,7 +44,7 @@ Public Class frmTelevisiones_EVEN
         sq += " LEFT OUTER JOIN Televisiones TV  ON PROG.idTV = TV.idTV"
         ' The idClase filter sits in the ON clause, not in WHERE. Broadcasts whose channel is of
         ' another class still appear, with nbTV as ''.
-        sq += "                                 AND TV.idClase = " & Trim(1)
+        sq += "                                 AND TV.idClase = " & Trim(TV_CLASE_DIRECTOS)
         sq += " WHERE idProgramacion > 0"
         sq += " AND idDeporte = " & Trim(CodigoDeporte)
         sq += " AND idCompe = " & Trim(iCompe_ACTIVA)
@@ -236,12 +236,12 @@ Public Class frmTelevisiones_EVEN
         ' Directo (1) must match the calendar's date and hour exactly. Diferido and Redifusión (2,
         ' 3) must differ in at least one of them. The check compares text, not parsed values.
         Select Case cbRetra.SelectedItem.indice
-            Case 1
+            Case TV_RETRA_DIRECTO
                 If txtFec.Text <> frmCal_CALEND.txtFecha.Text Or txtHor.Text <> frmCal_CALEND.txtHora.Text Then
                     MsgBox("LA FECHA Y LA HORA DEBEN SER LAS MISMAS QUE LAS DEL CALENDARIO", MsgBoxStyle.Critical, "")
                     Exit Function
                 End If
-            Case 2, 3
+            Case TV_RETRA_DIFERIDO, TV_RETRA_REDIFUSION
                 If txtFec.Text = frmCal_CALEND.txtFecha.Text And txtHor.Text = frmCal_CALEND.txtHora.Text Then
                     MsgBox("LA FECHA Y/O LA HORA DEBEN SER DISTINTAS QUE LAS DEL CALENDARIO", MsgBoxStyle.Critical, "")
                     Exit Function
@@ -301,7 +301,7 @@ Public Class frmTelevisiones_EVEN
                     ' Leer_Programacion splits again when it reads the row.
                     dc.Parameters.AddWithValue("@Fecha", Mid(txtFec.Text, 7, 4) & Mid(txtFec.Text, 4, 2) & Mid(txtFec.Text, 1, 2))
                     dc.Parameters.AddWithValue("@Hora", Trim(txtHor.Text))
-                    Dim i As Integer = dc.ExecuteNonQuery
+                    dc.ExecuteNonQuery()
                 Catch ex As Exception
                     MsgBox("sql = " & Trim(sqltmp) & ", Err: " & ex.ToString)
                     Exit Sub
@@ -352,14 +352,14 @@ Public Class frmTelevisiones_EVEN
                     sqltmp = sqltmp & "," & Trim(cbRetra.SelectedItem.indice)
                     sqltmp = sqltmp & ")"
                     Try
-                        Dim da As New Odbc.OdbcCommand(sqltmp, odbcMysql)
-                        da.Parameters.AddWithValue("@nbCompe", Trim(sDescri_ACTIVA))
-                        da.Parameters.AddWithValue("@nbProgramacion", sEvento)
-                        da.Parameters.AddWithValue("@CodFase", Trim(frmCal_CALEND.txtCodFas.Text))
-                        da.Parameters.AddWithValue("@Jornada", Trim(frmCal_CALEND.txtJor.Text))
-                        da.Parameters.AddWithValue("@Fecha", Mid(txtFec.Text, 7, 4) & Mid(txtFec.Text, 4, 2) & Mid(txtFec.Text, 1, 2))
-                        da.Parameters.AddWithValue("@Hora", Trim(txtHor.Text))
-                        Dim i As Integer = da.ExecuteNonQuery
+                        Dim dc As New Odbc.OdbcCommand(sqltmp, odbcMysql)
+                        dc.Parameters.AddWithValue("@nbCompe", Trim(sDescri_ACTIVA))
+                        dc.Parameters.AddWithValue("@nbProgramacion", sEvento)
+                        dc.Parameters.AddWithValue("@CodFase", Trim(frmCal_CALEND.txtCodFas.Text))
+                        dc.Parameters.AddWithValue("@Jornada", Trim(frmCal_CALEND.txtJor.Text))
+                        dc.Parameters.AddWithValue("@Fecha", Mid(txtFec.Text, 7, 4) & Mid(txtFec.Text, 4, 2) & Mid(txtFec.Text, 1, 2))
+                        dc.Parameters.AddWithValue("@Hora", Trim(txtHor.Text))
+                        dc.ExecuteNonQuery()
                     Catch ex As Exception
                         MsgBox("sql = " & Trim(sqltmp) & ", Err: " & ex.ToString)
                         ' No id is left for the caller, which then adds no grid row.
@@ -417,11 +417,11 @@ Public Class frmTelevisiones_EVEN
         sqltmp = "DELETE FROM TelevisionesProgramacion"
         sqltmp = sqltmp & " WHERE idProgramacion = ?"
         Try
-            Dim da As New Odbc.OdbcCommand(sqltmp, odbcMysql)
+            Dim dc As New Odbc.OdbcCommand(sqltmp, odbcMysql)
             ' The delete uses the idProgramacion in txtIdProgra, which was last filled by a grid
             ' click or an insert.
-            da.Parameters.AddWithValue("@idProgramacion", Trim(txtIdProgra.Text))
-            Dim i As Integer = da.ExecuteNonQuery
+            dc.Parameters.AddWithValue("@idProgramacion", Trim(txtIdProgra.Text))
+            dc.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("sql = " & Trim(sqltmp) & ", Err: " & ex.ToString)
             Exit Sub
@@ -453,10 +453,10 @@ Public Class frmTelevisiones_EVEN
         Dim frmTransmisor As New FrmTransmisor
         frmTransmisor.ShowDialog()
 
-        FormatoPro = 1
+        FormatoPro = FORMATO_FECHA_INI
         Dim frmFechas1 As New frmTelevisiones_FECHAS
         frmFechas1.ShowDialog()
-        FormatoPro = 2
+        FormatoPro = FORMATO_FECHA_FIN
         Dim frmFechas2 As New frmTelevisiones_FECHAS
         frmFechas2.ShowDialog()
 

@@ -5,12 +5,11 @@ Public Class frmTelevisiones_FECHAS
         ' FormatoPro 1 selects the start date and 2 the end date; any other value leaves the label
         ' and picker as designed.
         Select Case FormatoPro
-            Case 1
+            Case FORMATO_FECHA_INI
                 LbFecha.Text = "Selecciona fecha de inicio desde la que se incluirá la programación"
-                Dim dFecha As Date = Today
                 DateTimePicker1.Value = Today
 
-            Case 2
+            Case FORMATO_FECHA_FIN
                 LbFecha.Text = "Selecciona fecha de fin hasta la que se incluirá la programación"
                 ' DateSerial rolls overflow forward: month 11 + 3 becomes February of the next
                 ' year, and day 30 in that February rolls into early March.
@@ -21,13 +20,13 @@ Public Class frmTelevisiones_FECHAS
     End Sub
     Private Sub BtnAceptar_Click(sender As Object, e As EventArgs) Handles BtnAceptar.Click
         Select Case FormatoPro
-            Case 1
+            Case FORMATO_FECHA_INI
                 ' Builds an eight-digit year-month-day string with each part zero-padded, so month
                 ' 3 and day 5 end in "0305".
                 FechaIni = String.Format("{0:0000}", DateTimePicker1.Value.Date.Year)
                 FechaIni = FechaIni & String.Format("{0:00}", DateTimePicker1.Value.Date.Month)
                 FechaIni = FechaIni & String.Format("{0:00}", DateTimePicker1.Value.Date.Day)
-            Case 2
+            Case FORMATO_FECHA_FIN
                 FechaFin = String.Format("{0:0000}", DateTimePicker1.Value.Date.Year)
                 FechaFin = FechaFin & String.Format("{0:00}", DateTimePicker1.Value.Date.Month)
                 FechaFin = FechaFin & String.Format("{0:00}", DateTimePicker1.Value.Date.Day)
