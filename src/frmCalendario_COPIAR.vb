@@ -13,12 +13,12 @@ Public Class frmCalendario_COPIAR
         Dim bBuscar_SiNo As Boolean
 
         Select Case iTipoCambio
-            Case 21
+            Case TIPO_CAMBIO_FECHAS
 
                 Me.Text = "COPIAR LAS FECHAS DE CADA JORNADA DE UNA COMPETCIÓN A OTRA"
                 Me.btnAceptar.Text = "Actualizar fechas"
 
-            Case 23
+            Case TIPO_CAMBIO_DUPLICAR
                 Me.Text = "COPIAR CALENDARIO COMPLETO DE UNA COMPETCIÓN A OTRA"
                 Me.btnAceptar.Text = "Copiar Calendario"
 
@@ -35,9 +35,9 @@ Public Class frmCalendario_COPIAR
             ' For sport codes 10, 11, 111 and 211 every competition is offered as a source. For
             ' any other sport, only rows with idTipoCompe = 1 are offered.
             Select Case CodigoDeporte
-                Case 10, 11, 111, 211
+                Case DEP_MOT, DEP_AUT, DEP_RALLY, DEP_DAKAR
                 Case Else
-                    If frmCalendario.dgvCompe.Item("idTipoCompe", i).Value <> 1 Then
+                    If frmCalendario.dgvCompe.Item("idTipoCompe", i).Value <> TIPO_LIGA Then
                         bBuscar_SiNo = False
                     End If
             End Select
@@ -68,8 +68,8 @@ Public Class frmCalendario_COPIAR
         sCompe_ACTIVA = String.Format("{0:00000}", cbCompe.Items(cbCompe.SelectedIndex).indice)
         iCompe_ACTIVA = cbCompe.Items(cbCompe.SelectedIndex).indice
         Sacar_Partidos_Calendario(dgvPartidos, frmCal_CALEND.dgvEquipos, frmCal_CALEND.cbJornadas, frmCal_CALEND.cbFases, frmCal_CALEND.cbGrupos, frmCal_CALEND.cbFechaNBA, 1)
-        dgvPartidos.Columns(4).Visible = False
-        dgvPartidos.Columns(2).Width = 270
+        dgvPartidos.Columns(COL_CAL_PRU).Visible = False
+        dgvPartidos.Columns(COL_CAL_LOC).Width = 270
         Dim j, i As Int16
         Dim sCompeID As String
         ' Hiding columns 6 to 70 requires the grid to have at least 71 columns; otherwise
@@ -104,10 +104,10 @@ Public Class frmCalendario_COPIAR
 
         Me.Cursor = Cursors.WaitCursor
         Select Case iTipoCambio
-            Case 21
+            Case TIPO_CAMBIO_FECHAS
                 'otras fechas nuevo
                 Actualizar_Fechas()
-            Case 23
+            Case TIPO_CAMBIO_DUPLICAR
                 ' Case bSiNo is True, so templates are copied, before the calendar, only when the
                 ' box is checked. The calendar copy below always runs.
                 Select Case chkPlantilla.Checked
@@ -279,7 +279,7 @@ Public Class frmCalendario_COPIAR
                             ' this destination.
                             SiNo = MsgBox(sCompe_ACTIVA & " - " & sDescri_ACTIVA & Chr(13) & Chr(13) & "YA TIENE CALENDARIO. " & "¿ DESEAS BORRARLO?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "")
                             Select Case SiNo
-                                Case 7
+                                Case MsgBoxResult.No
                                     ' Answering No skips the insert for this destination only; the
                                     ' loop goes on to the next one.
                                     bSiNo = False
@@ -487,9 +487,9 @@ Public Class frmCalendario_COPIAR
     ''' </summary>
     Private Sub chkTodas_CheckedChanged(sender As Object, e As EventArgs) Handles chkTodas.CheckedChanged
         If chkTodas.Checked Then
-            Cargar_Competiciones_Combo(cbCompe, CodigoDeporte, 7, -1, False, "idCompeUnico", True)
+            Cargar_Competiciones_Combo(cbCompe, CodigoDeporte, ESTADO_COMPE_SI_FINALIZADO, -1, False, "idCompeUnico", True)
         Else
-            Cargar_Competiciones_Combo(cbCompe, CodigoDeporte, 0, -1, False, "idCompeUnico", True)
+            Cargar_Competiciones_Combo(cbCompe, CodigoDeporte, ESTADO_COMPE_NO_FINALIZADO, -1, False, "idCompeUnico", True)
         End If
     End Sub
     Private Sub chkPlantilla_CheckedChanged(sender As Object, e As EventArgs) Handles chkPlantilla.CheckedChanged

@@ -33,7 +33,7 @@ Public Class frmCalendario_CUADRO
         ' The listed sport codes always draw the bracket. Other sports draw it only when the
         ' chkOndenOctavos cell of the selected competition is 1.
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272     ' 072.TENIS, 112.MINI, 172.PADEL, 212.TENICE
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 ComprobarClasi = True
             Case Else
                 If frmCalendario.dgvCompe.Item("chkOndenOctavos", iRowCompe).Value = 1 Then        ' OTROS DEPORTES , NOS PASAN EL PARAMETRO (0,1), SEGUN LO NECESIOTEMOS
@@ -50,9 +50,9 @@ Public Class frmCalendario_CUADRO
                 ' ones the ReDim there drops from the arrays.
                 Unload_Cajas_Texto()
                 Select Case iTipoCompe
-                    Case 2, 11      ' ELIMINATORIAS DIRECTAS. DAVIS
+                    Case TIPO_ELIMINATORIAS, TIPO_COPADAVIS      ' ELIMINATORIAS DIRECTAS. DAVIS
                         Rellenar_Cuadros_Eliminatorias()
-                    Case 6      ' PLAYOFF
+                    Case TIPO_PLAYOFF      ' PLAYOFF
                         Rellenar_Cuadros_PlayOff()
                 End Select
 
@@ -84,7 +84,7 @@ Public Class frmCalendario_CUADRO
 
         ' These sport codes never load the player list, whether or not a bracket was drawn.
         Select Case CodigoDeporte
-            Case 9, 10, 11, 109, 111, 211
+            Case DEP_CIC_MAS, DEP_MOT, DEP_AUT, DEP_CIC_FEM, DEP_RALLY, DEP_DAKAR
             Case Else
                 Cargar_Deportistas_DataGrid(dgvEquipos)
         End Select
@@ -101,15 +101,15 @@ Public Class frmCalendario_CUADRO
         Dim x As Integer
         Dim y As Integer
         Dim sSQL As String
-        Dim [iF] As Integer
+        Dim iFil As Integer
         Dim iJ As Integer
 
         ' LLENAMOS LAS DIMENSIONES DE LOS ARRAYS 
         ' LAS FASES QUE TIENE
-        For [iF] = 1 To 10
-            T_FASES_CLASI([iF]) = 0
-            T_FASES_CODIGO([iF]) = 0
-        Next [iF]
+        For iFil = 1 To 10
+            T_FASES_CLASI(iFil) = 0
+            T_FASES_CODIGO(iFil) = 0
+        Next iFil
 
         ' MONTAMOS LA SQL 
         sSQL = "SELECT * FROM CompeticionesFases"
@@ -134,16 +134,16 @@ Public Class frmCalendario_CUADRO
             Exit Sub
         Else
             iNumeroFases = 0
-            For [iF] = 0 To Tabla_Fases.Rows.Count - 1
+            For iFil = 0 To Tabla_Fases.Rows.Count - 1
                 If iNumeroFases = 0 Then
                     ' The first row, with the highest CodFase, is the leftmost column and has the
                     ' most games. Its Puesto sizes the box arrays and picks the bracket image.
-                    iNumeroClasi = Tabla_Fases.Rows([iF])("Puesto")
+                    iNumeroClasi = Tabla_Fases.Rows(iFil)("Puesto")
                 End If
                 iNumeroFases = iNumeroFases + 1
-                T_FASES_CLASI(iNumeroFases) = Tabla_Fases.Rows([iF])("Puesto")
-                T_FASES_CODIGO(iNumeroFases) = Tabla_Fases.Rows([iF])("CodFase")
-            Next [iF]
+                T_FASES_CLASI(iNumeroFases) = Tabla_Fases.Rows(iFil)("Puesto")
+                T_FASES_CODIGO(iNumeroFases) = Tabla_Fases.Rows(iFil)("CodFase")
+            Next iFil
         End If
         ' LIMPIAMOS LA HOJA DE TRABAJO 
         Select Case T_FASES_CLASI(1)
@@ -203,7 +203,7 @@ Public Class frmCalendario_CUADRO
             iFas = iFas + 1
             ' Competition type 11 reads CalendarioDavis; every other type reads Calendario.
             Select Case iTipoCompe
-                Case 11
+                Case TIPO_COPADAVIS
                     sSQL = "SELECT * FROM CalendarioDavis"
                 Case Else
                     sSQL = "SELECT * FROM Calendario"
@@ -261,7 +261,6 @@ Public Class frmCalendario_CUADRO
                 txtCuadro_ORD(iFas, iJ).Enabled = False
 
                 ' RULETAS 
-                Dim iFaI As Short
                 Dim LocoVis As Short
                 For LocoVis = 1 To 2
                     ' CREAMOS EL CUADRADO EN EL LUGAR ADECUADO. DENTRO DE LA CASILLA ANTERIOR
@@ -307,12 +306,6 @@ Public Class frmCalendario_CUADRO
                     End If
                 End If
 
-                ' ASIGNAMOS EL VALIOR A LA ETIQUETA 
-                iFaI = Tabla_Juegos.Rows(y)("Orden") \ 2
-                If Tabla_Juegos.Rows(y)("Orden") Mod 2 <> 0 Then        ' comprobar si es par o impar
-                    iFaI = iFaI + 1
-                End If
-
                 ' The order box holds "Orden   ,idCal". Actualizar_Cuadro_Calendario takes idCal
                 ' from the part after the comma, so this format must stay as it is.
                 txtCuadro_ORD(iFas, iJ).Text = Trim(Tabla_Juegos.Rows(y)("Orden")) & "   ," & Trim(Tabla_Juegos.Rows(y)("idCal"))
@@ -320,7 +313,7 @@ Public Class frmCalendario_CUADRO
                 txtCuadro_NOM(iFas, iJ, 2).Text = Trim(Tabla_Juegos.Rows(y)("nbVis"))
 
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272     ' 072.TENIS, 112.MINI, 172.PADEL, 212.TENICE
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         Select Case iDivisionCompe
                             Case 2
                                 txtCuadro_NOM(iFas, iJ, 1).Text = Tenis_Acortar_Nombres(Trim(Tabla_Juegos.Rows(y)("nbLoc")) & " # " & Trim(Tabla_Juegos.Rows(y)("nbLoc2")))
@@ -393,15 +386,15 @@ Public Class frmCalendario_CUADRO
         Dim x As Integer
         Dim y As Integer
         Dim sSQL As String
-        Dim [iF] As Integer
+        Dim iFil As Integer
         Dim iJ As Integer
 
         ' LLENAMOS LAS DIMENSIONES DE LOS ARRAYS 
         ' LAS FASES QUE TIENE
-        For [iF] = 1 To 10
-            T_FASES_CLASI([iF]) = 0
-            T_FASES_CODIGO([iF]) = 0
-        Next [iF]
+        For iFil = 1 To 10
+            T_FASES_CLASI(iFil) = 0
+            T_FASES_CODIGO(iFil) = 0
+        Next iFil
 
         ' MONTAMOS LA SQL 
         sSQL = "SELECT * FROM CompeticionesFases"
@@ -424,14 +417,14 @@ Public Class frmCalendario_CUADRO
             Exit Sub
         Else
             iNumeroFases = 0
-            For [iF] = 0 To Tabla_Fases.Rows.Count - 1
+            For iFil = 0 To Tabla_Fases.Rows.Count - 1
                 If iNumeroFases = 0 Then
-                    iNumeroClasi = Tabla_Fases.Rows([iF])("Puesto")
+                    iNumeroClasi = Tabla_Fases.Rows(iFil)("Puesto")
                 End If
                 iNumeroFases = iNumeroFases + 1
-                T_FASES_CLASI(iNumeroFases) = Tabla_Fases.Rows([iF])("Puesto")
-                T_FASES_CODIGO(iNumeroFases) = Tabla_Fases.Rows([iF])("CodFase")
-            Next [iF]
+                T_FASES_CLASI(iNumeroFases) = Tabla_Fases.Rows(iFil)("Puesto")
+                T_FASES_CODIGO(iNumeroFases) = Tabla_Fases.Rows(iFil)("CodFase")
+            Next iFil
         End If
         ' LIMPIAMOS LA HOJA DE TRABAJO 
         Select Case T_FASES_CLASI(1)
@@ -533,7 +526,6 @@ Public Class frmCalendario_CUADRO
                 txtCuadro_ORD(iFas, iJ).Enabled = False
 
                 ' RULETAS 
-                Dim iFaI As Short
                 Dim LocoVis As Short
                 For LocoVis = 1 To 2
                     ' CREAMOS EL CUADRADO EN EL LUGAR ADECUADO. DENTRO DE LA CASILLA ANTERIOR
@@ -577,18 +569,12 @@ Public Class frmCalendario_CUADRO
                     End If
                 End If
 
-                ' ASIGNAMOS EL VALIOR A LA ETIQUETA 
-                iFaI = Tabla_Juegos.Rows(y)("Orden") \ 2
-                If Tabla_Juegos.Rows(y)("Orden") Mod 2 <> 0 Then        ' comprobar si es par o impar
-                    iFaI = iFaI + 1
-                End If
-
                 txtCuadro_ORD(iFas, iJ).Text = Trim(Tabla_Juegos.Rows(y)("Orden")) & "   ," & Trim(Tabla_Juegos.Rows(y)("idCal"))
                 txtCuadro_NOM(iFas, iJ, 1).Text = Trim(Tabla_Juegos.Rows(y)("nbLoc"))
                 txtCuadro_NOM(iFas, iJ, 2).Text = Trim(Tabla_Juegos.Rows(y)("nbVis"))
 
                 Select Case CodigoDeporte
-                    Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272     ' 072.TENIS, 112.MINI, 172.PADEL, 212.TENICE
+                    Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                         Select Case iDivisionCompe
                             Case 2
                                 txtCuadro_NOM(iFas, iJ, 1).Text = Tenis_Acortar_Nombres(Trim(Tabla_Juegos.Rows(y)("nbLoc")) & " # " & Trim(Tabla_Juegos.Rows(y)("nbLoc2")))
@@ -648,8 +634,6 @@ Public Class frmCalendario_CUADRO
     ''' empty and the result ends in "#". Parts after the second are dropped.
     ''' </summary>
     Public Function Tenis_Acortar_Nombres(ByVal sNom As String) As String
-        Dim sNomAcortado As String
-
         Dim sNombres() As String
         Dim sACORTADO() As String
         Dim i As Integer
@@ -669,9 +653,7 @@ Public Class frmCalendario_CUADRO
                 sACORTADO(i) = sACORTADO(i) & sNOM_TMP(ss)
             Next ss
         Next i
-        sNomAcortado = sACORTADO(0) & "#" & sACORTADO(1)
-
-        Tenis_Acortar_Nombres = sNomAcortado
+        Tenis_Acortar_Nombres = sACORTADO(0) & "#" & sACORTADO(1)
 
     End Function
 
@@ -753,13 +735,13 @@ Public Class frmCalendario_CUADRO
         iidCal = CInt(ss(1))
 
         ' PONER EL NOMBRE DEL EQUIPO
-        txtCuadro_NOM(indFas, iLin, iEqu).Text = dgvEquipos.Rows(indDGV).Cells(1).Value.ToString
+        txtCuadro_NOM(indFas, iLin, iEqu).Text = dgvEquipos.Rows(indDGV).Cells(COL_EQU_NOM).Value.ToString
 
         ' PONER LOS IDS DE EQUIPOS Y SUS PAISES
-        txtCuadro_IDS(indFas, iLin, iEqu).Text = dgvEquipos.Rows(indDGV).Cells(2).Value.ToString & "," & dgvEquipos.Rows(indDGV).Cells(3).Value.ToString
+        txtCuadro_IDS(indFas, iLin, iEqu).Text = dgvEquipos.Rows(indDGV).Cells(COL_EQU_COD).Value.ToString & "," & dgvEquipos.Rows(indDGV).Cells(COL_EQU_PAI).Value.ToString
 
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 sSQL = "UPDATE CalendarioDavis SET "
             Case Else
                 sSQL = "UPDATE Calendario SET "
@@ -771,16 +753,12 @@ Public Class frmCalendario_CUADRO
                 sSQL += "nbLoc='" & FormatMysqlText(Trim(txtCuadro_NOM(indFas, iLin, iEqu).Text)) & "'"
                 ' Ids pass through CInt, so only a number reaches the SQL. A non-numeric id throws
                 ' here, and txtCuadro_NOMDragDrop shows the message.
-                sSQL += ",idLoc=" & CStr(CInt(Trim(dgvEquipos.Rows(indDGV).Cells(2).Value)))
-                sSQL += ",PaisLoc='" & FormatMysqlText(Trim(dgvEquipos.Rows(indDGV).Cells(3).Value)) & "'"
-                Dim iHan_ELegido_ALAL As Integer = CInt(Trim(dgvEquipos.Rows(indDGV).Cells(2).Value))
-
-
+                sSQL += ",idLoc=" & CStr(CInt(Trim(dgvEquipos.Rows(indDGV).Cells(COL_EQU_COD).Value)))
+                sSQL += ",PaisLoc='" & FormatMysqlText(Trim(dgvEquipos.Rows(indDGV).Cells(COL_EQU_PAI).Value)) & "'"
             Case 2
                 sSQL += "nbVis='" & FormatMysqlText(Trim(txtCuadro_NOM(indFas, iLin, iEqu).Text)) & "'"
-                sSQL += ",idVis=" & CStr(CInt(Trim(dgvEquipos.Rows(indDGV).Cells(2).Value)))
-                sSQL += ",PaisVis='" & FormatMysqlText(Trim(dgvEquipos.Rows(indDGV).Cells(3).Value)) & "'"
-                Dim iHan_ELegido_ALAL As Integer = CInt(Trim(dgvEquipos.Rows(indDGV).Cells(2).Value))
+                sSQL += ",idVis=" & CStr(CInt(Trim(dgvEquipos.Rows(indDGV).Cells(COL_EQU_COD).Value)))
+                sSQL += ",PaisVis='" & FormatMysqlText(Trim(dgvEquipos.Rows(indDGV).Cells(COL_EQU_PAI).Value)) & "'"
 
         End Select
         sSQL += " WHERE idCompe = " & Trim(iCompe_ACTIVA)
@@ -858,7 +836,7 @@ Public Class frmCalendario_CUADRO
 
         If Tabla_Fases.Rows.Count > 0 Then
             Select Case iTipoCompe
-                Case 11
+                Case TIPO_COPADAVIS
                     sqltmp = "SELECT Count(*) FROM CalendarioDavis"
                 Case Else
                     sqltmp = "SELECT Count(*) FROM Calendario"
@@ -913,10 +891,10 @@ Public Class frmCalendario_CUADRO
         pos = Len(Trim(txtBuscar.Text))
 
         For i = 0 To dgvEquipos.Rows.Count - 1
-            If UCase(Mid(dgvEquipos.Rows(i).Cells(1).Value.ToString, 1, pos)) = UCase(Trim(txtBuscar.Text)) Then
+            If UCase(Mid(dgvEquipos.Rows(i).Cells(COL_EQU_NOM).Value.ToString, 1, pos)) = UCase(Trim(txtBuscar.Text)) Then
                 dgvEquipos.FirstDisplayedScrollingRowIndex = i
                 ' Mono only stores that index; moving the current cell is what scrolls the row into view.
-                dgvEquipos.CurrentCell = dgvEquipos.Item(1, i)
+                dgvEquipos.CurrentCell = dgvEquipos.Item(COL_EQU_NOM, i)
                 dgvEquipos.ClearSelection()
                 Exit For
             End If
@@ -938,7 +916,7 @@ Public Class frmCalendario_CUADRO
         Dim sLOC_VIS As String
         Dim bLineaCorrecta As Boolean
 
-        Dim ErrorsINC_IDPare As Short = 0
+        Dim iJugadoresErroneos As Short = 0
 
         ' A failed query exits the function with this True still set.
         Comprobar_Cuadro_Tenis = True
@@ -947,7 +925,7 @@ Public Class frmCalendario_CUADRO
         ' COMPROBAR EL CUADRO 
         For iFas = 1 To iNumeroFases - 1
             Select Case iTipoCompe
-                Case 11
+                Case TIPO_COPADAVIS
                     sql = "SELECT * FROM CalendarioDavis"
                 Case Else
                     sql = "SELECT * FROM Calendario"
@@ -995,7 +973,7 @@ Public Class frmCalendario_CUADRO
                 End Select
 
                 If bLineaCorrecta = False Then
-                    ErrorsINC_IDPare += 1
+                    iJugadoresErroneos += 1
                 End If
 
             Next iJVL
@@ -1004,9 +982,9 @@ Public Class frmCalendario_CUADRO
         Next iFas
 
         ' PUEDE QUE NO HAYA NINGUN FALLO A LA PRIMERA RONDA
-        If ErrorsINC_IDPare > 0 Then
+        If iJugadoresErroneos > 0 Then
             MsgBox("CUADRO DE ELIMINATORIAS INCORRECTO" & vbCr & vbCr & _
-                   "NÚMERO DE JUGADORES ERRONEOS:   " & Trim(ErrorsINC_IDPare) & "    (fondo rojo)", _
+                   "NÚMERO DE JUGADORES ERRONEOS:   " & Trim(iJugadoresErroneos) & "    (fondo rojo)", _
                    MsgBoxStyle.Critical, "")
             Comprobar_Cuadro_Tenis = False
         Else
@@ -1029,7 +1007,7 @@ Public Class frmCalendario_CUADRO
         Comprobar_Cuadro_Tenis_Ganador = True
 
         Select Case iTipoCompe
-            Case 11
+            Case TIPO_COPADAVIS
                 sqltmp = "SELECT * FROM CalendarioDavis"
             Case Else
                 sqltmp = "SELECT * FROM Calendario"
