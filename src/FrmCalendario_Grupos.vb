@@ -10,7 +10,7 @@ Public Class FrmCalendario_Grupos
 
     Private Sub cbDep_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbDep.SelectedIndexChanged
         ' Competitions are reloaded whenever the selected sport changes.
-        Cargar_Competiciones_Combo(cbCom, cbDep.SelectedItem.indice, 0, -1, False, "Division", False)
+        Cargar_Competiciones_Combo(cbCom, cbDep.SelectedItem.indice, ESTADO_COMPE_NO_FINALIZADO, -1, False, "Division", False)
     End Sub
 
     ''' <summary>

@@ -25,8 +25,8 @@ Public Class frmCalendario_BUSCAR
         Select Case CodigoDeporte
             ' For these sport codes with iTipoCompe = 8 the method returns before any combo is
             ' filled, so cbEqu, cbRival and both state combos stay empty.
-            Case 12, 19, 72, 112, 119, 172, 212, 219, 272
-                If iTipoCompe = 8 Then
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
+                If iTipoCompe = TIPO_RANKING Then
                     Exit Sub
                 Else
                     Call Cargar_Deportistas_Combo_Tenis(Me.cbEqu)
@@ -101,22 +101,22 @@ Public Class frmCalendario_BUSCAR
 
         Next
 
-        dataGrid.Columns(2).HeaderText = "Jornada"
-        dataGrid.Columns(1).HeaderText = "Grupo"
-        dataGrid.Columns(3).HeaderText = "Local"
-        dataGrid.Columns(4).HeaderText = "Visitante"
-        dataGrid.Columns(5).HeaderText = "Fecha"
-        dataGrid.Columns(6).HeaderText = "Resultado"
-        dataGrid.Columns(0).HeaderText = "Fase"
-        dataGrid.Columns(7).HeaderText = "Orden"
-        dataGrid.Columns(8).HeaderText = "Estado"
+        dataGrid.Columns(COL_CAL_BUS_JOR).HeaderText = "Jornada"
+        dataGrid.Columns(COL_CAL_BUS_GRU).HeaderText = "Grupo"
+        dataGrid.Columns(COL_CAL_BUS_LOC).HeaderText = "Local"
+        dataGrid.Columns(COL_CAL_BUS_VIS).HeaderText = "Visitante"
+        dataGrid.Columns(COL_CAL_BUS_FEC).HeaderText = "Fecha"
+        dataGrid.Columns(COL_CAL_BUS_RES).HeaderText = "Resultado"
+        dataGrid.Columns(COL_CAL_BUS_FAS).HeaderText = "Fase"
+        dataGrid.Columns(COL_CAL_BUS_ORD).HeaderText = "Orden"
+        dataGrid.Columns(COL_CAL_BUS_EST).HeaderText = "Estado"
 
-        dataGrid.Columns(3).Width = 200
-        dataGrid.Columns(4).Width = 200
+        dataGrid.Columns(COL_CAL_BUS_LOC).Width = 200
+        dataGrid.Columns(COL_CAL_BUS_VIS).Width = 200
 
-        dataGrid.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-        dataGrid.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-        dataGrid.Columns(2).DefaultCellStyle.Format = "##,##0.00"
+        dataGrid.Columns(COL_CAL_BUS_LOC).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        dataGrid.Columns(COL_CAL_BUS_VIS).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        dataGrid.Columns(COL_CAL_BUS_JOR).DefaultCellStyle.Format = "##,##0.00"
 
     End Sub
 
@@ -164,7 +164,7 @@ Public Class frmCalendario_BUSCAR
         If Me.dgvCalendario.Rows.Count > 0 Then
 
 
-            If e.ColumnIndex = 2 Then 'jornada
+            If e.ColumnIndex = COL_CAL_BUS_JOR Then 'jornada
                 If orden = 1 Then
                     Me.dgvCalendario.Sort(New OrdenarColumnaNumerica(System.Windows.Forms.SortOrder.Ascending, e.ColumnIndex))
                     orden = 0

@@ -42,7 +42,7 @@ Public Class frmCalendario_CAMBIO_EQU
 
     Private Sub cbDep_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbDep.SelectedIndexChanged
         If cbDep.SelectedIndex < 0 Then Exit Sub
-        Cargar_Competiciones_Combo(cbCom, cbDep.SelectedItem.indice, 0, -1, False, "Division", False) 'indice=deporte / Indice2=Categoria
+        Cargar_Competiciones_Combo(cbCom, cbDep.SelectedItem.indice, ESTADO_COMPE_NO_FINALIZADO, -1, False, "Division", False) 'indice=deporte / Indice2=Categoria
 
         If bBuscar = True Then
             For i As Int16 = 0 To cbCom.Items.Count - 1
@@ -56,7 +56,6 @@ Public Class frmCalendario_CAMBIO_EQU
     End Sub
 
     Private Sub cbCom_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbCom.SelectedIndexChanged
-        If cbCom.SelectedIndex < 0 Then Exit Sub
         If cbCom.SelectedIndex < 0 Then Exit Sub
 
         txt_idCompe.Text = cbCom.SelectedItem.indice
@@ -75,7 +74,7 @@ Public Class frmCalendario_CAMBIO_EQU
     End Sub
 
     Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
-        Dim sql As String, sEquipos As String = ""
+        Dim sql As String, sTablas As String = ""
 
         ' The match is an exact string comparison against the text in txt_idEquipo_OK.
         Dim vector As String() = Split(sEquipos_Cambio, ",")
@@ -87,16 +86,16 @@ Public Class frmCalendario_CAMBIO_EQU
 
         Select Case cbTablas.SelectedItem.indice
             Case 1
-                sEquipos = "EL CALENDARIO"
+                sTablas = "EL CALENDARIO"
             Case 2
-                sEquipos = "LA CLASIFICACIÓN"
+                sTablas = "LA CLASIFICACIÓN"
             Case 99
-                sEquipos = "EL CALENDARIO Y LA CLASIFICACIÓN"
+                sTablas = "EL CALENDARIO Y LA CLASIFICACIÓN"
         End Select
 
-        ' A reply of 7 (No) leaves every table untouched.
-        SiNo = MsgBox("SE VA A CAMBIAR EL EQUIPO EN " & sEquipos & Chr(13) & Chr(13) & "¿ESTÁS SEGUROS ?", MsgBoxStyle.Question + vbYesNo)
-        If SiNo = 7 Then Exit Sub
+        ' A reply of No leaves every table untouched.
+        SiNo = MsgBox("SE VA A CAMBIAR EL EQUIPO EN " & sTablas & Chr(13) & Chr(13) & "¿ESTÁS SEGUROS ?", MsgBoxStyle.Question + vbYesNo)
+        If SiNo = vbNo Then Exit Sub
 
         ' Home and away sides are updated as separate statements. Only the home update also sets
         ' idEstadio, taken from the correct team's indice2.
@@ -157,7 +156,7 @@ Public Class frmCalendario_CAMBIO_EQU
                 End Try
         End Select
 
-        MsgBox("EQUIPO CAMBIADO EN " & sEquipos, MsgBoxStyle.Information, "")
+        MsgBox("EQUIPO CAMBIADO EN " & sTablas, MsgBoxStyle.Information, "")
 
     End Sub
 

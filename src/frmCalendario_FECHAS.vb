@@ -281,8 +281,8 @@ Public Class frmCalendario_FECHAS
 
     ''' <summary>
     ''' Selecting the jornada in cbJornadas makes its SelectedIndexChanged load it (teams and
-    ''' matches). If it is not in the list, is already selected, or the competition is a play off
-    ''' (type 7, whose handler loads nothing), the grid is reloaded directly.
+    ''' matches). If it is not in the list, is already selected, or the competition is a stage
+    ''' competition (TIPO_ETAPAS, whose handler loads nothing), the grid is reloaded directly.
     ''' </summary>
     Private Sub Mostrar_Jornada(iJornada As Integer)
         Dim i As Integer
@@ -292,7 +292,7 @@ Public Class frmCalendario_FECHAS
             If frmCal_CALEND.cbJornadas.Items(i).indice = iJornada Then iIndice = i
         Next
 
-        If iIndice >= 0 And iIndice <> frmCal_CALEND.cbJornadas.SelectedIndex And iTipoCompe <> 7 Then
+        If iIndice >= 0 And iIndice <> frmCal_CALEND.cbJornadas.SelectedIndex And iTipoCompe <> TIPO_ETAPAS Then
             frmCal_CALEND.cbJornadas.SelectedIndex = iIndice
         Else
             Call Sacar_Partidos_Calendario(frmCal_CALEND.dgvPartidos, frmCal_CALEND.dgvEquipos, frmCal_CALEND.cbJornadas, frmCal_CALEND.cbFases, frmCal_CALEND.cbGrupos, frmCal_CALEND.cbFechaNBA, 1)

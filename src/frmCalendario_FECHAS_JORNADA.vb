@@ -18,9 +18,9 @@ Public Class frmCalendario_FECHAS_JORNADA
         Cargar_Conceptos_Combo(cbDep, 4, "nbConcepto", "", "-1")
 
         Select Case iProcedencia_CAL
-            Case 51, 52
+            Case PROCEDE_FORM_MDI, PROCEDE_FORM_MODELO
                 GroupBox_ORI.Visible = False
-            Case 53
+            Case PROCEDE_FORM_COPIAR
                 GroupBox_ORI.Visible = True
         End Select
 
@@ -29,12 +29,12 @@ Public Class frmCalendario_FECHAS_JORNADA
         For iData = 0 To (cbDep.Items.Count - 1)
 
             Select Case iProcedencia_CAL
-                Case 51, 53
+                Case PROCEDE_FORM_MDI, PROCEDE_FORM_COPIAR
                     If (cbDep.Items(iData).indice = CodigoDeporte) Then
                         cbDep.SelectedIndex = iData
                         Exit For
                     End If
-                Case 52
+                Case PROCEDE_FORM_MODELO
                     If (cbDep.Items(iData).indice = frmCal_MODELO.cbDep.SelectedItem.indice) Then
                         cbDep.SelectedIndex = iData
                         Exit For
@@ -53,20 +53,20 @@ Public Class frmCalendario_FECHAS_JORNADA
 
         ' Both combos are filled from the same sport, so dates can only be copied between
         ' competitions of one sport.
-        Cargar_Competiciones_Combo(cbCom, CInt(cbDep.SelectedItem.indice), 0, 1, False, "Temporada", False)
-        Cargar_Competiciones_Combo(cbCom_FEC, CInt(cbDep.SelectedItem.indice), 0, 1, False, "Temporada", False)
+        Cargar_Competiciones_Combo(cbCom, CInt(cbDep.SelectedItem.indice), ESTADO_COMPE_NO_FINALIZADO, TIPO_CLUBS, False, "Temporada", False)
+        Cargar_Competiciones_Combo(cbCom_FEC, CInt(cbDep.SelectedItem.indice), ESTADO_COMPE_NO_FINALIZADO, TIPO_CLUBS, False, "Temporada", False)
         If bBuscar Then
             Dim iData As Int16
 
             For iData = 0 To (cbCom.Items.Count - 1)
 
                 Select Case iProcedencia_CAL
-                    Case 51, 53
+                    Case PROCEDE_FORM_MDI, PROCEDE_FORM_COPIAR
                         If (cbCom.Items(iData).indice = iCompe_ACTIVA) Then
                             cbCom.SelectedIndex = iData
                             Exit For
                         End If
-                    Case 52
+                    Case PROCEDE_FORM_MODELO
                         If (cbCom.Items(iData).indice = frmCal_MODELO.cbCom.SelectedItem.indice) Then
                             cbCom.SelectedIndex = iData
                             Exit For
@@ -195,7 +195,7 @@ Public Class frmCalendario_FECHAS_JORNADA
         Chequear_Datos_Entrada = True
 
         Select Case iProcedencia_CAL
-            Case 51, 52
+            Case PROCEDE_FORM_MDI, PROCEDE_FORM_MODELO
                 If Trim(txt_idCompe.Text) = "" Then
                     MsgBox("DEBE INDICAR LA COMPETICIÓN DE LA CUAL QUIERE   CAMBIAR LAS FECHAS", vbExclamation, "")
                     Chequear_Datos_Entrada = False
@@ -203,7 +203,7 @@ Public Class frmCalendario_FECHAS_JORNADA
                 End If
 
             ' In copy mode only the source competition is required here.
-            Case 53
+            Case PROCEDE_FORM_COPIAR
                 If Trim(txt_idCompe_FEC.Text) = "" Then
                     MsgBox("DEBE INDICAR LA COMPETICIÓN DE LA CUAL QUIERE COPIA LAS FECHAS", vbExclamation, "")
                     Chequear_Datos_Entrada = False
@@ -233,16 +233,11 @@ Public Class frmCalendario_FECHAS_JORNADA
 
     Private Sub dgvJor_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvJor.CellClick
 
-        Dim iFila As Integer
-        Dim iColumna As Integer
-
         ' A header click chooses no row.
         If e.RowIndex < 0 Then Exit Sub
-        iFila = dgvJor.CurrentCell.RowIndex
-        iColumna = dgvJor.CurrentCell.ColumnIndex
 
         ' Remembers the clicked row; the date picked in the calendar is written to this row.
-        iRowFechaJor = iFila
+        iRowFechaJor = dgvJor.CurrentCell.RowIndex
 
         If MonthCalendar1.Visible = False Then
             MonthCalendar1.Visible = True

@@ -36,7 +36,7 @@ Public Class frmCalendario_MODELOS
 
     Private Sub cbDep_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbDep.SelectedIndexChanged
         If cbDep.SelectedIndex < 0 Then Exit Sub
-        Cargar_Competiciones_Combo(Me.cbCom, cbDep.SelectedItem.indice, 0, 1, False, "Temporada", False)
+        Cargar_Competiciones_Combo(Me.cbCom, cbDep.SelectedItem.indice, ESTADO_COMPE_NO_FINALIZADO, TIPO_CLUBS, False, "Temporada", False)
 
         ' Busca Competición de la compe activa
         If Not bBuscar Then Exit Sub
@@ -51,7 +51,7 @@ Public Class frmCalendario_MODELOS
 
     Private Sub cbDepMod_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbDepMod.SelectedIndexChanged
         If cbDepMod.SelectedIndex < 0 Then Exit Sub
-        Cargar_Competiciones_Combo(Me.cbComMod, cbDepMod.SelectedItem.indice, -1, 1, False, "Temporada", False)
+        Cargar_Competiciones_Combo(Me.cbComMod, cbDepMod.SelectedItem.indice, -1, TIPO_CLUBS, False, "Temporada", False)
     End Sub
 
     Private Sub cbCom_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cbCom.SelectedIndexChanged
@@ -461,7 +461,7 @@ Public Class frmCalendario_MODELOS
         If SiNo = vbNo Then Exit Sub
 
         ' Indicar desde dónde ejecuta la forma 
-        iProcedencia_CAL = 52
+        iProcedencia_CAL = PROCEDE_FORM_MODELO
         frmCal_JORNADA = New frmCalendario_FECHAS_JORNADA
         frmCal_JORNADA.ShowDialog()
         ' Disposed here: under Mono, finalizing a dialog whose owner is also garbage crashes the program.

@@ -55,7 +55,6 @@ Public Class frmCalendario_UTC
     End Sub
 
     Private Sub MonthCalendar1_DateSelected(sender As Object, e As DateRangeEventArgs) Handles MonthCalendar1.DateSelected
-        txtFecORI.Text = Mid(MonthCalendar1.SelectionStart, 1, 2) & "-" & Mid(MonthCalendar1.SelectionStart, 4, 2) & "-" & Mid(MonthCalendar1.SelectionStart, 7, 4)
         txtFecORI.Text = Formatear_Fechas(MonthCalendar1.SelectionStart, "D/M/A", "D-M-A")
         MonthCalendar1.Visible = False
     End Sub
@@ -146,16 +145,16 @@ Public Class frmCalendario_UTC
             txtUtcDES.Text = tz.ToString
 
             'Convertir la hora de Madrid con la de la Zona seleccionada
-            Dim MadHor As DateTime
+            Dim OriHor As DateTime
             ' Mirror of btnCalularDES: the Madrid fields are the input and the origin fields
             ' receive the result.
             If TimeZoneInfo.Local.IsInvalidTime(hh) Then MsgBox("HORA INCORRECTA: " & txtHorDES.Text, MsgBoxStyle.Exclamation, "") : Exit Sub
-            MadHor = TimeZoneInfo.ConvertTime(hh, TimeZoneInfo.Local, zonaHoraria)
+            OriHor = TimeZoneInfo.ConvertTime(hh, TimeZoneInfo.Local, zonaHoraria)
 
-            txtFecORI.Text = String.Format("{0:00}", MadHor.Day) & "-" & String.Format("{0:00}", MadHor.Month) & "-" & String.Format("{0:0000}", MadHor.Year)
-            txtHorORI.Text = String.Format("{0:00}", MadHor.Hour) & String.Format("{0:00}", MadHor.Minute)
+            txtFecORI.Text = String.Format("{0:00}", OriHor.Day) & "-" & String.Format("{0:00}", OriHor.Month) & "-" & String.Format("{0:0000}", OriHor.Year)
+            txtHorORI.Text = String.Format("{0:00}", OriHor.Hour) & String.Format("{0:00}", OriHor.Minute)
 
-            tz = zonaHoraria.GetUtcOffset(MadHor)
+            tz = zonaHoraria.GetUtcOffset(OriHor)
             txtUtcORI.Text = tz.ToString
 
         End If
