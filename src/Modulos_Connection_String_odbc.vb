@@ -55,10 +55,10 @@ Module Modulos_Connection_String_odbc
                 ' Mode 1 points at the local SQL Express instance and mode 2 at the server. Any
                 ' other mode leaves Data Source empty.
                 Select Case iModoTrabajo
-                    Case 1
+                    Case MODO_TRABAJO_EN_LOCAL
 
                         sTmp = "(local)\SQLEXPRESS; "
-                    Case 2
+                    Case MODO_TRABAJO_EN_SERVIDOR
                         sTmp = "servidor2.example; "
                 End Select
                 sStrConnexio = "Provider=SQLOLEDB; Data Source=" & sTmp & "Initial Catalog=" & sNombreBD & "; " _
@@ -93,14 +93,14 @@ Module Modulos_Connection_String_odbc
         ' string with no message.
         Select Case iModoTrabajo
 
-            Case 1
+            Case MODO_TRABAJO_EN_LOCAL
                 If Dir("C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml") = "" Then
                     MsgBox("Sacar_String_Conexion_XML, ERR : NO EXISTE EL FICHERO DE CONFIGURACIÓN" & vbCr & vbCr & "C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml")
                     End
                 Else
                     Sacar_String_ConexionOdbc_XML = Leer_String_ConexionOdbc_XML(TipoAcceso, bIs64BitProcess)
                 End If
-            Case 2
+            Case MODO_TRABAJO_EN_SERVIDOR
                 If My.Computer.FileSystem.FileExists("C:\Drasara\Config\CFG_MYSQL_CONNECTION.Xml") Then
                     Try
                         Sacar_String_ConexionOdbc_XML = Leer_String_ConexionOdbc_XML(TipoAcceso, bIs64BitProcess)
@@ -150,16 +150,16 @@ Module Modulos_Connection_String_odbc
         nodeList = Nothing
         If bIs64BitProcess Then
             Select Case iModoTrabajo
-                Case 1
+                Case MODO_TRABAJO_EN_LOCAL
                     nodeList = xmlDoc.SelectNodes("Configuracion/ParametrosBBDD_Local_YYY/DataBase")
-                Case 2
+                Case MODO_TRABAJO_EN_SERVIDOR
                     nodeList = xmlDoc.SelectNodes("Configuracion/ParametrosBBDD_Servidor_YYY/DataBase")
             End Select
         Else
             Select Case iModoTrabajo
-                Case 1
+                Case MODO_TRABAJO_EN_LOCAL
                     nodeList = xmlDoc.SelectNodes("Configuracion/ParametrosBBDD_Local_YYY/DataBase")
-                Case 2
+                Case MODO_TRABAJO_EN_SERVIDOR
                     nodeList = xmlDoc.SelectNodes("Configuracion/ParametrosBBDD_Servidor_YYY/DataBase")
             End Select
         End If
@@ -172,9 +172,9 @@ Module Modulos_Connection_String_odbc
                 If nodeList.Item(i).SelectSingleNode("@ACTIVA").Value = "1" Then
                     bEstado = False
                     Select Case iModoTrabajo
-                        Case 1
+                        Case MODO_TRABAJO_EN_LOCAL
                             bEstado = True
-                        Case 2
+                        Case MODO_TRABAJO_EN_SERVIDOR
                             bEstado = True
                     End Select
 
@@ -210,9 +210,9 @@ Module Modulos_Connection_String_odbc
         Dim nodeList As XmlNodeList
 
 
-        ' Trim(2) gives "2", so server mode is the result when the file fails to load or the node
+        ' "2" (server mode) is the result when the file fails to load or the node
         ' is missing. Only the first MODO_TRABAJO node is read.
-        Leer_ModoTrabajo_XML = Trim(2)
+        Leer_ModoTrabajo_XML = "2"
 
         xmlDoc = New XmlDocument
 

@@ -9,9 +9,7 @@ Module Modulos_sql_Competiciones
     Public Sub Cargar_Competiciones_DataGrid(ByVal dgv As DataGridView, ByVal iDep As Short, ByVal iEstado As Short, ByVal sWhere As String)
         Dim dataSet As New DataSet
         Dim sqltmp As String
-        Dim nivel As Short
 
-        sqltmp = ""
         sqltmp = "SELECT IFNULL(DEP.abrConcepto,'') as nbDeporte"
         sqltmp += ", idCompe"
         sqltmp += ", nbCompe"
@@ -88,8 +86,6 @@ Module Modulos_sql_Competiciones
         dgv.AllowUserToDeleteRows = False
         dgv.AllowUserToOrderColumns = False
         dgv.ReadOnly = True
-
-        nivel = Nivel_Usuario
 
         ' These names must match the column names and aliases in the SELECT. If a name changes in
         ' the query, the lookup here throws.

@@ -8,32 +8,29 @@ Module Modulos_sql_Deportes
     ''' </summary>
     Public Sub Cargar_Deportes_DataGrid(ByVal dgv As DataGridView, ByVal sWhere As String)
 
-        Dim cnPromocodes As OdbcConnection
-        Dim sqlPromocodes As String
-        Dim dtsPromocodes As DataSet
+        Dim sqlDeportes As String
+        Dim dtsDeportes As DataSet
 
-        cnPromocodes = Modulos_Connection_String_odbc.odbcMysql
+        dtsDeportes = New DataSet
 
-        dtsPromocodes = New DataSet
-
-        sqlPromocodes = "SELECT nbConcepto"
-        sqlPromocodes = sqlPromocodes & ", idConcepto"
-        sqlPromocodes = sqlPromocodes & ", abrConcepto"
-        sqlPromocodes = sqlPromocodes & " FROM Conceptos "
-        sqlPromocodes = sqlPromocodes & " WHERE idTipo = 4"
+        sqlDeportes = "SELECT nbConcepto"
+        sqlDeportes = sqlDeportes & ", idConcepto"
+        sqlDeportes = sqlDeportes & ", abrConcepto"
+        sqlDeportes = sqlDeportes & " FROM Conceptos "
+        sqlDeportes = sqlDeportes & " WHERE idTipo = 4"
 
         If Trim(sWhere) <> "" Then
             ' Appended straight after "WHERE idTipo = 4", so sWhere must begin with a connector
             ' such as AND.
-            sqlPromocodes = sqlPromocodes & " " & sWhere
+            sqlDeportes = sqlDeportes & " " & sWhere
         End If
 
-        sqlPromocodes = sqlPromocodes & " ORDER BY nbConcepto"
-        odbcAdapter = New Odbc.OdbcDataAdapter(sqlPromocodes, cnPromocodes)
+        sqlDeportes = sqlDeportes & " ORDER BY nbConcepto"
+        odbcAdapter = New Odbc.OdbcDataAdapter(sqlDeportes, odbcMysql)
 
         Try
-            odbcAdapter.Fill(dtsPromocodes)
-            dgv.DataSource = dtsPromocodes.Tables(0).DefaultView
+            odbcAdapter.Fill(dtsDeportes)
+            dgv.DataSource = dtsDeportes.Tables(0).DefaultView
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             ' On failure the grid and Array_Deportes stay as they were.

@@ -17,7 +17,7 @@ Module Modulos_sql_Deportistas
         controlCombo.Items.Add(New addLista("[TODOS]", 0, 0))
 
         Select Case iTipoCompe
-            Case 11 'Copa Davis
+            Case TIPO_COPADAVIS 'Copa Davis
                 sqltmp = "SELECT * FROM CalendarioDavis"
             Case Else
                 sqltmp = "SELECT * FROM Calendario"
@@ -67,26 +67,26 @@ Module Modulos_sql_Deportistas
         Select Case CodigoDeporte
             ' Codes 212, 219 and 272 each query players from two sport codes: 12 and 112, 19 and
             ' 119, 72 and 172.
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iTipoCompe
-                    Case 11
+                    Case TIPO_COPADAVIS
                         ' An iProcedencia other than 1 or 2 leaves sqltmp empty. The fill then
                         ' fails, and the method ends in the catch after showing the message.
                         Select Case iProcedencia
-                            Case 1
+                            Case OPC_FORM_MDI
                                 sqltmp = "SELECT nbEquipo, idEquipo, Pais FROM Equipos "
                                 sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                                 sqltmp = sqltmp & " ORDER BY nbEquipo"
-                            Case 2
+                            Case OPC_FORM_CHILD
                                 sqltmp = "SELECT nbJugador, idJugador, Pais FROM Jugadores "
 
                                 Select Case CodigoDeporte
-                                    Case 212
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(12) & "," & Trim(112) & ")"
-                                    Case 219
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(19) & "," & Trim(119) & ")"
-                                    Case 272
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(72) & "," & Trim(172) & ")"
+                                    Case DEP_TENIS_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_TENIS_MAS) & "," & Trim(DEP_TENIS_FEM) & ")"
+                                    Case DEP_BAD_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_BAD_MAS) & "," & Trim(DEP_BAD_FEM) & ")"
+                                    Case DEP_PADEL_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_PADEL_MAS) & "," & Trim(DEP_PADEL_FEM) & ")"
                                     Case Else
                                         sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                                 End Select
@@ -100,36 +100,33 @@ Module Modulos_sql_Deportistas
                     Case Else
                         sqltmp = "SELECT nbJugador, idJugador, Pais FROM Jugadores "
                         Select Case CodigoDeporte
-                            Case 212
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(12) & "," & Trim(112) & ")"
-                            Case 219
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(19) & "," & Trim(119) & ")"
-                            Case 272
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(72) & "," & Trim(172) & ")"
+                            Case DEP_TENIS_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_TENIS_MAS) & "," & Trim(DEP_TENIS_FEM) & ")"
+                            Case DEP_BAD_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_BAD_MAS) & "," & Trim(DEP_BAD_FEM) & ")"
+                            Case DEP_PADEL_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_PADEL_MAS) & "," & Trim(DEP_PADEL_FEM) & ")"
                             Case Else
                                 sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                         End Select
                         sqltmp = sqltmp & " ORDER BY nbJugador"
                 End Select
 
-            Case 11 'Combo Paises Tenis
+            Case DEP_AUT
                 ' The constant 0 takes the third slot, so the row still has three columns for the
                 ' positional copy.
                 sqltmp = "SELECT nbConcepto, idConcepto, 0 FROM ConceptosDeportes"
                 sqltmp = sqltmp & " WHERE idTipo = 14 ORDER BY nbConcepto"
 
-            Case 10 'Combo Paises Padel
+            Case DEP_MOT
                 sqltmp = "SELECT nbConcepto, idConcepto, 0 FROM ConceptosDeportes"
                 sqltmp = sqltmp & " WHERE idTipo = 15 ORDER BY nbConcepto"
 
-            Case 111 'Combo Paises Badminton
+            Case DEP_RALLY
                 sqltmp = "SELECT nbConcepto, idConcepto, 0 FROM ConceptosDeportes"
                 sqltmp = sqltmp & " WHERE idTipo = 16 ORDER BY nbConcepto"
 
             Case Else
-                sqltmp = "SELECT nbEquipo, idEquipo, Pais FROM Equipos "
-                sqltmp = sqltmp & " ORDER BY Nombre"
-
                 sqltmp = "SELECT EQU.nbEquipo, EQU.idEquipo, EQU.Pais"
                 sqltmp = sqltmp & " FROM EquiposTemporadas TEM"
                 sqltmp = sqltmp & " LEFT OUTER JOIN Equipos   EQU  ON TEM.idEquipo = EQU.idEquipo"
@@ -158,9 +155,9 @@ Module Modulos_sql_Deportistas
             ' Rows.Count - 1 points at the row just added only while the grid shows no new-row
             ' placeholder at the end.
             dataGrid.Rows.Add()
-            dataGrid.Item(1, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(0))
-            dataGrid.Item(2, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(1))
-            dataGrid.Item(3, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(2))
+            dataGrid.Item(COL_EQU_NOM, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(0))
+            dataGrid.Item(COL_EQU_COD, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(1))
+            dataGrid.Item(COL_EQU_PAI, dataGrid.Rows.Count - 1).Value = Trim(dTable.Rows(k).Item(2))
         Next
         dTable = Nothing
 
@@ -178,7 +175,7 @@ Module Modulos_sql_Deportistas
         controlCombo.Items.Add(New addLista("[TODOS]", 0, 0))
 
         Select Case CodigoDeporte
-            Case 10, 11, 111 'Combo Paises
+            Case DEP_MOT, DEP_AUT, DEP_RALLY 'Combo Paises
                 sqltmp = "SELECT nbPais, 0, Pais FROM Paises"
                 sqltmp = sqltmp & " ORDER BY nbPais"
             Case Else
@@ -226,24 +223,24 @@ Module Modulos_sql_Deportistas
         sqltmp = ""
 
         Select Case CodigoDeporte
-            Case 12, 19, 21, 33, 72, 112, 119, 121, 133, 172, 212, 219, 272
+            Case DEP_TENIS_MAS, DEP_BAD_MAS, DEP_BOX_MAS, DEP_JUD_MAS, DEP_PADEL_MAS, DEP_TENIS_FEM, DEP_BAD_FEM, DEP_BOX_FEM, DEP_JUD_FEM, DEP_PADEL_FEM, DEP_TENIS_MIX, DEP_BAD_MIX, DEP_PADEL_MIX
                 Select Case iTipoCompe
-                    Case 11 'Provienen de Equipos
+                    Case TIPO_COPADAVIS 'Provienen de Equipos
 
                         Select Case iProcedencia
-                            Case 1 'Deportistas son Equipos
+                            Case OPC_FORM_MDI 'Deportistas son Equipos
                                 sqltmp = "SELECT nbEquipo, idEquipo, Pais FROM Equipos "
                                 sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                                 sqltmp = sqltmp & " ORDER BY nbEquipo"
-                            Case 2 'Deportistas son Jugadores
+                            Case OPC_FORM_CHILD 'Deportistas son Jugadores
                                 sqltmp = "SELECT nbJugador, idJugador, Pais FROM Jugadores "
                                 Select Case CodigoDeporte
-                                    Case 212
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(12) & "," & Trim(112) & ")"
-                                    Case 219
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(19) & "," & Trim(119) & ")"
-                                    Case 272
-                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(72) & "," & Trim(172) & ")"
+                                    Case DEP_TENIS_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_TENIS_MAS) & "," & Trim(DEP_TENIS_FEM) & ")"
+                                    Case DEP_BAD_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_BAD_MAS) & "," & Trim(DEP_BAD_FEM) & ")"
+                                    Case DEP_PADEL_MIX
+                                        sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_PADEL_MAS) & "," & Trim(DEP_PADEL_FEM) & ")"
                                     Case Else
                                         sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                                 End Select
@@ -256,12 +253,12 @@ Module Modulos_sql_Deportistas
 
                         sqltmp = "SELECT nbJugador, idJugador, Pais FROM Jugadores "
                         Select Case CodigoDeporte
-                            Case 212
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(12) & "," & Trim(112) & ")"
-                            Case 219
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(19) & "," & Trim(119) & ")"
-                            Case 272
-                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(72) & "," & Trim(172) & ")"
+                            Case DEP_TENIS_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_TENIS_MAS) & "," & Trim(DEP_TENIS_FEM) & ")"
+                            Case DEP_BAD_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_BAD_MAS) & "," & Trim(DEP_BAD_FEM) & ")"
+                            Case DEP_PADEL_MIX
+                                sqltmp = sqltmp & " WHERE idDeporte IN (" & Trim(DEP_PADEL_MAS) & "," & Trim(DEP_PADEL_FEM) & ")"
                             Case Else
                                 sqltmp = sqltmp & " WHERE idDeporte = " & Trim(CodigoDeporte)
                         End Select
@@ -270,13 +267,10 @@ Module Modulos_sql_Deportistas
 
                 End Select
 
-            Case 10, 11, 111 'Combo Paises
+            Case DEP_MOT, DEP_AUT, DEP_RALLY 'Combo Paises
                 sqltmp = "SELECT nbPais, 0, Pais FROM Paises"
                 sqltmp = sqltmp & " ORDER BY nbPais"
             Case Else
-                sqltmp = "SELECT nbEquipo, idEquipo, Pais FROM Equipos "
-                sqltmp = sqltmp & " ORDER BY Nombre"
-
                 sqltmp = "SELECT EQU.nbEquipo, EQU.idEquipo, EQU.Pais"
                 sqltmp = sqltmp & " FROM EquiposTemporadas TEM"
                 sqltmp = sqltmp & " LEFT OUTER JOIN Equipos   EQU  ON TEM.idEquipo = EQU.idEquipo"
