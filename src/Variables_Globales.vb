@@ -19,7 +19,7 @@ Module Variables_Globales
     Public frmCal_CALEND As frmCalendario_CALEND
     Public frmCal_MODELO As frmCalendario_MODELOS
     Public frmCal_JORNADA As frmCalendario_FECHAS_JORNADA
-    Public frmCal_CANBIO As frmCalendario_CAMBIO_EQU
+    Public frmCal_CAMBIO As frmCalendario_CAMBIO_EQU
 
     ''' <summary>
     ''' Each path starts and ends with a backslash. Put a drive or root without a trailing separator

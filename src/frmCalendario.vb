@@ -1314,9 +1314,9 @@ Public Class frmCalendario
     End Sub
     Private Sub Util_CambiarEquipoPorOtro_Click(sender As Object, e As EventArgs) Handles Util_CambiarEquipoPorOtro.Click
 
-        frmCal_CANBIO = New frmCalendario_CAMBIO_EQU
-        frmCal_CANBIO.ShowDialog()
-        frmCal_CANBIO = Nothing
+        frmCal_CAMBIO = New frmCalendario_CAMBIO_EQU
+        frmCal_CAMBIO.ShowDialog()
+        frmCal_CAMBIO = Nothing
 
     End Sub
 
