@@ -4,7 +4,7 @@ Imports System.Xml
 
 Module Modulos_Connection_String_odbc
     Public bMySqlConnection As Boolean
-    Public bdODBC As ODBCconnection
+    Public bdODBC As OdbcConnection
     Public odbcMysql As OdbcConnection
 
 
@@ -266,7 +266,7 @@ Module Modulos_Connection_String_odbc
 
         Try
 
-            bdODBC = New ODBCconnection
+            bdODBC = New OdbcConnection
             odbcMysql = bdODBC.OpenDatabaseOdbc("", "", "optaesp_allsports", BBDD_MYSQL, TipoAcceso, bIs64BitProcess)
             bdODBC = Nothing
 

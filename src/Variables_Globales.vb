@@ -29,7 +29,7 @@ Module Variables_Globales
     Public Const DIR_INFOFUTBOL As String = "\Infofutbol\BasesDatos\"
     Public Const DIR_CONFIG As String = "\Infofutbol\Config\"
     Public Const FICHERO_CONFIG = "CFG_MYSQL_CONNECTION.Xml"
-    Public bdODBC As ODBCconnection
+    Public bdODBC As OdbcConnection
     Public odbcAdapter As OdbcDataAdapter
 
     ''' <summary>
