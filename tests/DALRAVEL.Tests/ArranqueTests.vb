@@ -1,6 +1,6 @@
 Public Class ArranqueTests
     <Fact>
-    Public Sub J1_Arranque_conecta_elige_usuario_y_carga_deportes_y_competiciones()
+    Public Sub Arranque_conecta_elige_usuario_y_carga_deportes_y_competiciones()
         Arrancar()
 
         Dim f = Principal
@@ -15,7 +15,7 @@ Public Class ArranqueTests
     End Sub
 
     <Fact>
-    Public Sub J1_Con_una_sola_competicion_se_carga_sin_mostrar_la_lista()
+    Public Sub Con_una_sola_competicion_se_carga_sin_mostrar_la_lista()
         Arrancar()
         Competicion(902, 16, 1, {1, "Alfa", "Beta", "20270110", "1800"})
         Try
@@ -32,7 +32,7 @@ End Class
 
 Public Class CompeticionTests
     <Fact>
-    Public Sub J4_Elegir_competicion_carga_calendario_y_habilita_menus()
+    Public Sub Elegir_competicion_carga_calendario_y_habilita_menus()
         Arrancar()
         Competicion(901, 1, 1, {1, "Alfa", "Beta", "20270110", "1800"}, {1, "Gamma", "Delta", "20270110", "2000"})
 

@@ -64,7 +64,7 @@ Public Class CalendTests
     End Function
 
     <Fact>
-    Public Sub J27_Jornada_fase_y_fecha_NBA_recargan_los_partidos()
+    Public Sub Jornada_fase_y_fecha_NBA_recargan_los_partidos()
         Liga(8401)
         c.cbJornadas.SelectedIndex = 1
         Assert.Equal({"Gamma"}, Nombres(c.dgvPartidos, 2))
@@ -77,7 +77,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J28_Aceptar_graba_el_partido_con_su_fecha_UTC()
+    Public Sub Aceptar_graba_el_partido_con_su_fecha_UTC()
         Nba(8404)
         c.cbFechaNBA.SelectedIndex = 4
         Equipo("Omega d'Or") : c.btnLoc.PerformClick()
@@ -95,7 +95,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J28_Aceptar_rechaza_una_fecha_o_una_hora_incorrecta()
+    Public Sub Aceptar_rechaza_una_fecha_o_una_hora_incorrecta()
         Liga(8405)
         Equipo("Eta") : c.btnLoc.PerformClick()
         Equipo("Delta") : c.btnVis.PerformClick()
@@ -109,7 +109,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J29_Modificar_guarda_los_cambios_del_partido_elegido()
+    Public Sub Modificar_guarda_los_cambios_del_partido_elegido()
         Liga(8406)
         Clic(c.dgvPartidos, 2, 0)
         Assert.Equal({"Alfa", "Beta", "24-01-2027", "2100"}, {c.txtLoc.Text, c.txtVis.Text, c.txtFecha.Text, c.txtHora.Text})
@@ -136,7 +136,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J30_Eliminar_solo_para_el_nivel_99_y_con_sus_arbitros()
+    Public Sub Eliminar_solo_para_el_nivel_99_y_con_sus_arbitros()
         Liga(8407)
         Ejecutar("REPLACE INTO CalendarioArbitros VALUES (8407, 2, 1, 8402)")
         c.cbJornadas.SelectedIndex = 1
@@ -164,7 +164,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J31_Vaciar_devuelve_el_partido_a_sus_huecos()
+    Public Sub Vaciar_devuelve_el_partido_a_sus_huecos()
         Copa(8408)
         c.cbFases.SelectedIndex = 0
         Clic(c.dgvPartidos, 2, 0)
@@ -176,7 +176,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J32_Cambiar_local_por_visitante()
+    Public Sub Cambiar_local_por_visitante()
         Liga(8409)
         Clic(c.dgvPartidos, 2, 0)
         c.btnCambiar.PerformClick()
@@ -192,7 +192,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J33_Clasificados_botones_arrastre_y_busqueda_de_equipos()
+    Public Sub Clasificados_botones_arrastre_y_busqueda_de_equipos()
         Copa(8410)
         c.chkClasificados.Checked = True
         c.cbFases.SelectedIndex = 1
@@ -210,7 +210,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J34_Todos_los_estadios_todos_los_arbitros_y_asistentes()
+    Public Sub Todos_los_estadios_todos_los_arbitros_y_asistentes()
         Liga(8411)
         Clic(c.dgvPartidos, 2, 0)
         c.btnTodosEstadios.PerformClick()
@@ -238,7 +238,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J35_TV_anade_y_borra_la_programacion_del_partido()
+    Public Sub TV_anade_y_borra_la_programacion_del_partido()
         Liga(8412)
         Clic(c.dgvPartidos, 2, 0)
         Const cuenta = "SELECT COUNT(*) FROM TelevisionesProgramacion WHERE idCompe = 8412 AND idCal = 1 AND idTV = 8401 AND Fecha = '20270124' AND Hora = '2100'"
@@ -266,7 +266,7 @@ Public Class CalendTests
     End Sub
 
     <Fact>
-    Public Sub J36_UTC_convierte_la_hora_y_la_pasa_al_partido()
+    Public Sub UTC_convierte_la_hora_y_la_pasa_al_partido()
         Liga(8413)
         Clic(c.dgvPartidos, 2, 0)
         EnDialogo(Of frmCalendario_UTC)(Sub() c.btnUTC.PerformClick(),

@@ -36,7 +36,7 @@ Public Class CuadroTests
     End Function
 
     <Fact>
-    Public Sub J41_Cuadro_se_dibuja_y_arrastrar_un_jugador_a_una_casilla_graba_el_partido()
+    Public Sub Cuadro_se_dibuja_y_arrastrar_un_jugador_a_una_casilla_graba_el_partido()
         Arrancar()
         Try
             Deporte(12)
@@ -69,7 +69,7 @@ Public Class CuadroTests
     End Sub
 
     <Fact>
-    Public Sub J25_Comprobar_cuadros_de_tenis_senala_el_ganador_mal_colocado()
+    Public Sub Comprobar_cuadros_de_tenis_senala_el_ganador_mal_colocado()
         Arrancar()
         Try
             Deporte(12)
@@ -91,7 +91,7 @@ Public Class CuadroTests
     End Sub
 
     <Fact>
-    Public Sub J37_Pruebas_de_una_etapa_cambian_fecha_hora_y_estado()
+    Public Sub Pruebas_de_una_etapa_cambian_fecha_hora_y_estado()
         Arrancar()
         Try
             Deporte(10)
@@ -123,7 +123,7 @@ Public Class CuadroTests
     End Sub
 
     <Fact>
-    Public Sub J38_Eliminatoria_Davis_abre_sus_partidos_y_graba_uno_con_la_eliminatoria()
+    Public Sub Eliminatoria_Davis_abre_sus_partidos_y_graba_uno_con_la_eliminatoria()
         Arrancar()
         Try
             Deporte(12)

@@ -51,7 +51,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J9_Cambiar_fechas_a_jornadas_completas_en_partidos_sin_jugar()
+    Public Sub Cambiar_fechas_a_jornadas_completas_en_partidos_sin_jugar()
         Arrancar()
         Liga(3491)
         Ejecutar("UPDATE Calendario SET idEstado = 7 WHERE idCompe = 3491 AND idCal = 2")
@@ -65,7 +65,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J18_Copiar_fechas_a_otra_competicion_pone_UTC_a_sus_pruebas()
+    Public Sub Copiar_fechas_a_otra_competicion_pone_UTC_a_sus_pruebas()
         Motociclismo(Sub()
             Competicion(3492, 10, 5, {1, "Jerez", "", "", ""}, {2, "Mugello", "", "", ""})
             Competicion(3493, 10, 5, {1, "Jerez", "", "20270321", "1300"}, {2, "Mugello", "", "20270411", "1300"})
@@ -85,7 +85,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J10_Cambiar_fechas_y_horas_de_la_jornada_mostrada()
+    Public Sub Cambiar_fechas_y_horas_de_la_jornada_mostrada()
         EnJornada1(3431, Principal.Util_CambiarFechas, Sub(f)
             f.dgvFechas.Item(COL_CAL_FEC, 0).Value = "11-01-2027"
             f.dgvFechas.Item(COL_CAL_HOR, 1).Value = "2115"
@@ -96,7 +96,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J11_Crear_jornada_de_vuelta_con_local_y_visitante_cambiados()
+    Public Sub Crear_jornada_de_vuelta_con_local_y_visitante_cambiados()
         EnJornada1(3441, Principal.Util_JornadaVuelta, Sub(f)
             f.txtJornada.Text = "3"
             f.txtFecha.Text = "31-01-2027"
@@ -106,7 +106,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J12_Cambiar_de_jornada_los_partidos_mostrados()
+    Public Sub Cambiar_de_jornada_los_partidos_mostrados()
         EnJornada1(3451, Principal.Util_CambiarJornada, Sub(f)
             f.txtJornada.Text = "4"
             f.btnAceptar.PerformClick()
@@ -115,7 +115,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J16_Crear_calendario_de_un_modelo_y_poner_fechas_a_sus_jornadas()
+    Public Sub Crear_calendario_de_un_modelo_y_poner_fechas_a_sus_jornadas()
         Arrancar()
         Competicion(3461, 1, 1, {1, "Uno", "Dos", "", ""}, {1, "Tres", "Cuatro", "", ""}, {2, "Dos", "Tres", "", ""}, {2, "Cuatro", "Uno", "", ""})
         Equipos(3461, "Uno", "Dos", "Tres", "Cuatro")
@@ -134,7 +134,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J16_Equipo_que_descansa_flechas_y_destino_con_mas_de_una_jornada()
+    Public Sub Equipo_que_descansa_flechas_y_destino_con_mas_de_una_jornada()
         Arrancar()
         Competicion(3467, 1, 1, {1, "Uno", "Dos", "", ""}, {1, "Tres", "Cuatro", "", ""}, {2, "Dos", "Tres", "", ""}, {2, "Cuatro", "Uno", "", ""})
         Equipos(3467, "Uno", "Dos", "Tres", "Cuatro")
@@ -169,7 +169,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J17_Copiar_calendario_sin_fechas_deja_los_partidos_sin_comenzar()
+    Public Sub Copiar_calendario_sin_fechas_deja_los_partidos_sin_comenzar()
         Motociclismo(Sub()
             Competicion(3494, 10, 5, {1, "Jerez", "", "20270320", "1400"}, {2, "Mugello", "", "20270410", "1400"})
             Ejecutar("UPDATE Competiciones M, Calendario C SET M.idEstado = 7, C.idEstado = 7 WHERE M.idCompe = 3494 AND C.idCompe = 3494")
@@ -194,7 +194,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J20_Cambiar_nombre_de_grupo()
+    Public Sub Cambiar_nombre_de_grupo()
         Arrancar()
         Liga(3471)
         Ejecutar("UPDATE Calendario SET Grupo = IF(idCal = 1, 'A', 'B') WHERE idCompe = 3471")
@@ -210,7 +210,7 @@ Public Class FormulariosTests
     End Sub
 
     <Fact>
-    Public Sub J24_Cambiar_un_equipo_por_otro_en_el_calendario()
+    Public Sub Cambiar_un_equipo_por_otro_en_el_calendario()
         Arrancar()
         Liga(3481)
         Equipos(3481, "Alfa", "Beta", "Gamma", "Delta")

@@ -19,7 +19,7 @@ Public Class PrincipalTests
     End Function
 
     <Fact>
-    Public Sub J2_Cambiar_de_deporte_y_volver_a_futbol()
+    Public Sub Cambiar_de_deporte_y_volver_a_futbol()
         Arrancar()
         Competicion(3401, 2, 1, {1, "Alfa", "Beta", "20270110", "1800"})
         Competicion(3402, 2, 1, {1, "Alfa", "Beta", "20270110", "1800"})
@@ -46,7 +46,7 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub J3_chkTodas_lista_las_finalizadas_o_las_abiertas()
+    Public Sub chkTodas_lista_las_finalizadas_o_las_abiertas()
         Arrancar()
         Competicion(3403, 1, 1, {1, "Alfa", "Beta", "20270110", "1800"})
         Competicion(3407, 1, 1, {1, "Alfa", "Beta", "20270110", "1800"})
@@ -63,7 +63,7 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub J5_Los_menus_muestran_su_formulario()
+    Public Sub Los_menus_muestran_su_formulario()
         Arrancar()
         Competicion(3404, 1, 1, {1, "Alfa", "Beta", "20270110", "1800"})
         Elegir(3404)
@@ -95,7 +95,7 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub J39_Buscar_partidos_de_un_equipo_y_ordenar_por_jornada()
+    Public Sub Buscar_partidos_de_un_equipo_y_ordenar_por_jornada()
         Arrancar()
         Liga(3405)
         Dim b = Buscar
@@ -121,7 +121,7 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub J39_Buscar_en_Copa_Davis_muestra_eliminatorias_y_partidos()
+    Public Sub Buscar_en_Copa_Davis_muestra_eliminatorias_y_partidos()
         Arrancar()
         Competicion(3408, 12, 11)
         Ejecutar("DELETE FROM CalendarioDavis WHERE idCompe = 3408")
@@ -140,7 +140,7 @@ Public Class PrincipalTests
     End Sub
 
     <Fact>
-    Public Sub J40_Cambiar_de_estado_los_partidos_encontrados()
+    Public Sub Cambiar_de_estado_los_partidos_encontrados()
         Arrancar()
         Liga(3406)
         Ejecutar("UPDATE Calendario SET idEstado = 7 WHERE idCompe = 3406 AND Jornada = 1")

@@ -36,7 +36,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J6_Actualizar_nombres_copia_nombre_y_pais_de_cada_equipo()
+    Public Sub Actualizar_nombres_copia_nombre_y_pais_de_cada_equipo()
         Dim id = Liga(6506)
         Responder("Yes")
         Principal.Util_ActualizarNombres.PerformClick()
@@ -46,7 +46,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J7_Actualizar_estadios_pone_el_del_equipo_local()
+    Public Sub Actualizar_estadios_pone_el_del_equipo_local()
         Dim id = Liga(6507)
         Responder("Yes")
         Principal.Util_ActualizarEstadios.PerformClick()
@@ -69,7 +69,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J8_Paises_tenistas_rellena_los_vacios_desde_Jugadores()
+    Public Sub Paises_tenistas_rellena_los_vacios_desde_Jugadores()
         Arrancar()
         Competicion(6508, 12, 2, {1, "Nadal", "Sinner", "20270110", "1200"})
         Ejecutar("UPDATE Calendario SET idLoc = 6211, idVis = 6212, PaisVis = 'ZZZ' WHERE idCompe = 6508")
@@ -88,7 +88,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J13_Renumerar_jornadas_da_una_por_fecha_NBA()
+    Public Sub Renumerar_jornadas_da_una_por_fecha_NBA()
         Nba(6513)
         Ejecutar("UPDATE Calendario SET FechaNBA = ELT(idCal, '2027-01-11T20:00', '2027-01-09T20:30', '2027-01-11T22:00') WHERE idCompe = 6513")
         Responder("Yes")
@@ -97,7 +97,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J14_Calcular_fecha_UTC_de_la_competicion_activa()
+    Public Sub Calcular_fecha_UTC_de_la_competicion_activa()
         Dim id = Liga(6514)
         Ejecutar("UPDATE Calendario SET idEstadio = 6301 WHERE idCompe = ? AND idCal = 1", id)
         Responder("Yes")
@@ -108,7 +108,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J15_Calcular_fecha_NBA_en_hora_de_Nueva_York()
+    Public Sub Calcular_fecha_NBA_en_hora_de_Nueva_York()
         Nba(6515)
         Responder("Yes")
         Principal.Util_CalcularFechaNBA.PerformClick()
@@ -117,7 +117,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J19_Borrar_calendario_con_resultados_tras_tres_confirmaciones()
+    Public Sub Borrar_calendario_con_resultados_tras_tres_confirmaciones()
         Dim id = Liga(6519)
         Ejecutar("INSERT INTO Clasificacion (idCompe, Jornada, idEquipo) VALUES (?, 1, 6201)", id)
         Ejecutar("INSERT INTO CalendarioArbitros (idCompe, idCal, idOrden, idArbitro) VALUES (?, 1, 1, 7)", id)
@@ -129,7 +129,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J21_Directo_de_la_jornada_y_de_todo_el_calendario_con_su_log()
+    Public Sub Directo_de_la_jornada_y_de_todo_el_calendario_con_su_log()
         Dim id = Liga(6521)
         Dim antes = If(IO.File.Exists(LOG), IO.File.ReadAllLines(LOG).Length, 0)
         frmCal_CALEND.cbJornadas.SelectedIndex = 0
@@ -146,7 +146,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J22_TV_seleccionada_a_los_partidos_sin_TV_de_la_jornada()
+    Public Sub TV_seleccionada_a_los_partidos_sin_TV_de_la_jornada()
         Dim id = Liga(6522)
         frmCal_CALEND.cbJornadas.SelectedIndex = 0
         ElegirTV()
@@ -156,7 +156,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J23_Directo_y_TV_a_los_partidos_sin_comenzar_del_equipo()
+    Public Sub Directo_y_TV_a_los_partidos_sin_comenzar_del_equipo()
         Dim id = Liga(6523)
         frmCal_CALEND.txtCodLoc.Text = "6201"
         frmCal_CALEND.cbDirecto.SelectedIndex = 1
@@ -168,7 +168,7 @@ Public Class UtilidadesTests
     End Sub
 
     <Fact>
-    Public Sub J26_Borrar_hora_de_los_partidos_sin_comenzar()
+    Public Sub Borrar_hora_de_los_partidos_sin_comenzar()
         Dim id = Liga(6526)
         Ejecutar("UPDATE Calendario SET FechaUTC = '2027-01-10T17:00:00' WHERE idCompe = ?", id)
         Responder("Yes")
