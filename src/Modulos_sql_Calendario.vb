@@ -480,7 +480,7 @@ Module Modulos_sql_Calendario
 
         dgvPar.Rows.Clear()
 
-        'SQLTMP
+        'SQL
         sqltmp = "SELECT * FROM Calendario"
         sqltmp = sqltmp & " WHERE idCompe = " & Trim(idCompe)
         If iJor > 0 Then sqltmp = sqltmp & " AND Jornada = " & Trim(iJor)
@@ -526,7 +526,7 @@ Module Modulos_sql_Calendario
         Dim dt As DataTable
         Dim sqltmp As String
 
-        'SQLTMP
+        'SQL
         sqltmp = "SELECT * FROM Calendario"
         sqltmp = sqltmp & " WHERE idCompe = " & Trim(iCom)
         sqltmp = sqltmp & "   AND idEstado <> 0"
@@ -556,7 +556,7 @@ Salir:
         Dim dt As DataTable
         Dim sqltmp As String
 
-        'SQLTMP
+        'SQL
         sqltmp = "SELECT COUNT(*) FROM Calendario"
         sqltmp = sqltmp & " WHERE idCompe = " & Trim(idCompe)
         sqltmp = sqltmp & " AND Grupo = ?"

@@ -280,7 +280,6 @@ Partial Public Class frmCalendario_CALEND
             Case TIPO_ETAPAS, TIPO_RANKING
                 Select Case CodigoDeporte
                     Case DEP_ATL_MAS, DEP_ATL_FEM
-                        'NBA 
                     Case Else
                         ' For types 7 and 8, except sport codes 13 and 113, adding a round already
                         ' in column 0 of dgvPartidos is rejected.

@@ -361,7 +361,7 @@ Partial Public Class frmCalendario_CALEND
     End Sub
 
     ''' <summary>
-    ''' Play-off competitions (type 7) load nothing when the matchday changes. This early exit also
+    ''' Stage competitions (TIPO_ETAPAS) load nothing when the matchday changes. This early exit also
     ''' keeps Limpiar_Campos from re-entering when it clears the matchday.
     ''' </summary>
     Private Sub cbJornadas_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbJornadas.SelectedIndexChanged
