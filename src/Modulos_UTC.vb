@@ -323,9 +323,9 @@ Module Modulos_UTC
 
         dFechaUnoEnero = New Date(iYear, 1, 1)
         ' These three values are days of the year counted from 1 January = 1. iDiaAñoPartido is the
-        ' match day, iDiaAñoCambioVerano is the summer change Sunday and iDiaAñoCambioInvierno is the winter change
-        ' Sunday. Only days are compared, so a match on the summer change Sunday counts as summer
-        ' at any hour, and one on the winter change Sunday counts as winter.
+        ' match day, iDiaAñoCambioVerano is the summer change Sunday and iDiaAñoCambioInvierno is
+        ' the winter change Sunday. Only days are compared, so a match on the summer change Sunday
+        ' counts as summer at any hour, and one on the winter change Sunday counts as winter.
         iDiaAñoPartido = DateDiff("d", dFechaUnoEnero, dFechaPartido) + 1
 
         iDiaAñoCambioVerano = DateDiff("d", dFechaUnoEnero, dFechaCambioVerano) + 1
