@@ -4,6 +4,9 @@ Public Class CalendTests
 
     Public Sub New()
         Arrancar()
+        ' The calendar child in front, as a user brings it before working in it: a competition
+        ' chosen while another child is shown loads no stadiums, as GroupEst is hidden then.
+        Principal.menuFrmCALEND.PerformClick()
         c = frmCal_CALEND
         Dim n = "Alfa Beta Gamma Delta Epsilon Zeta Eta Theta Iota Kappa Lambda Mu Nu Xi Omicron Pi Rho Sigma Tau Omega".Split(" "c)
         For i = 0 To 19 ' Eta has no stadium
